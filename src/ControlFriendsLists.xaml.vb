@@ -1,0 +1,79 @@
+Imports System.Windows.Controls
+Imports System.Windows.Input
+Imports FirstFloor.ModernUI.Windows
+Imports FirstFloor.ModernUI.Windows.Navigation
+Imports MicroVK.Api
+Imports MicroVK.ApiTypes
+
+Public NotInheritable Class ControlFriendsLists
+	Implements IContent
+
+	''' <summary>
+	''' -1 means no list has been shown yet, so the first selection always loads its members.
+	''' </summary>
+	Private _id As Integer = -1
+
+	Public Sub OnFragmentNavigation(e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
+
+	End Sub
+
+	Public Async Sub OnNavigatedTo(e As NavigationEventArgs) Implements IContent.OnNavigatedTo
+		' Lists are fetched only on the first visit. If the request returns nothing,
+		' ItemsSource stays Nothing and the next visit tries again.
+		If Me.FriendsListBox1.ItemsSource Is Nothing Then
+			Me.FriendsListBox1.ItemsSource = (Await Friends.GetLists())?.items
+			If Me.FriendsListBox1.Items.Count > 0 Then
+				Me.FriendsListBox1.SelectedIndex = 0
+				Me.UpdateViewListBox()
+			End If
+		End If
+	End Sub
+
+	Public Sub OnNavigatedFrom(e As NavigationEventArgs) Implements IContent.OnNavigatedFrom
+
+	End Sub
+
+	Public Sub OnNavigatingFrom(e As NavigatingCancelEventArgs) Implements IContent.OnNavigatingFrom
+
+	End Sub
+
+	''' <summary>
+	''' Clicking the list that is already selected fires this too. UpdateViewListBox skips the
+	''' reload in that case.
+	''' </summary>
+	Private Sub FriendsListBox1_OnPreviewMouseUp(sender As Object, e As MouseButtonEventArgs)
+		Me.UpdateViewListBox()
+	End Sub
+
+	Private Sub FriendsViewListBox1_OnPreviewMouseUp(sender As Object, e As MouseButtonEventArgs)
+		Me.UpdateModernFrame()
+	End Sub
+
+	Private Sub UpdateModernFrame()
+		If Me.FriendsViewListBox1.SelectedItem IsNot Nothing Then
+			Dim selectedUser As user = TryCast(FriendsViewListBox1.SelectedItem, user)
+			Me.ModernFrame1.Source = New Uri("/Pages/PageUserInfo.xaml#user_id=" & CStr(selectedUser.id) & "&margin=-360", UriKind.RelativeOrAbsolute)
+		End If
+	End Sub
+
+	Public Async Sub UpdateViewListBox()
+		If FriendsListBox1.SelectedItem Is Nothing Then
+			Return
+		End If
+		Dim listItem As FriendListItem = TryCast(FriendsListBox1.SelectedItem, FriendListItem)
+
+		' Reselecting the list already shown does nothing, so its members are not fetched
+		' again.
+		If listItem.id = Me._id Then
+			Return
+		End If
+		' The id is stored before the await. A repeat click during loading then returns early
+		' instead of starting a second request.
+		Me._id = listItem.id
+		' Clears the profile on the right, since that friend may not belong to the newly
+		' chosen list.
+		ModernFrame1.Source = Nothing
+		Me.FriendsViewListBox1.ItemsSource = (Await MicroVK.Api.Friends.Get("", "", "", {MicroVK.Api.Enums.fields.photo_100}, "", listItem.id, "name"))?.items
+	End Sub
+
+End Class

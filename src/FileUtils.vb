@@ -1,0 +1,59 @@
+Imports System.IO
+Imports System.Text
+
+
+Public Class FileUtils
+
+
+    Public Shared Async Function ReadTextAsync(filePath As String) As Task(Of String)
+        Try
+            If Not File.Exists(filePath) Then Return String.Empty
+            Using sourceStream As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read, FileShare.Write)
+                Dim result As Byte() = New Byte(sourceStream.Length - 1) {}
+                Await sourceStream.ReadAsync(result, 0, sourceStream.Length)
+                Dim encoding = New UTF8Encoding(False)
+                Dim t = encoding.GetString(result)
+                If result.Length > 2 AndAlso result(0) = &HEF AndAlso result(1) = &HBB AndAlso result(2) = &HBF Then
+                    t = t.Substring(1)
+                End If
+                Return t
+            End Using
+        Catch ex As Exception
+            MetricaManager.ReportError(ex.Message, ex)
+            Return String.Empty
+        End Try
+    End Function
+
+    Public Shared Async Sub WriteTextAsync(filePath As String, text As String)
+        Try
+            Using sourceStream As FileStream = File.Open(filePath, FileMode.Create, FileAccess.Write)
+                Dim result As Byte() = Encoding.UTF8.GetBytes(text)
+                Await sourceStream.WriteAsync(result, 0, result.Length)
+            End Using
+        Catch ex As Exception
+            MetricaManager.ReportError(ex.Message, ex)
+        End Try
+    End Sub
+
+    Public Shared Async Function ReadJsonAsync(Of T As New)(filePath As String) As Task(Of T)
+        Try
+            Dim readText = Await ReadTextAsync(filePath)
+
+            If readText.IsNullOrEmpty() Then
+                Return New T()
+            End If
+
+            Dim result = Await MyJsonConvert.DeserializeObjectAsync(Of T)(readText)
+            Return result
+        Catch ex As Exception
+            MetricaManager.ReportError(ex.Message, ex)
+            Return New T()
+        End Try
+    End Function
+
+    Public Shared Async Sub WriteJsonAsync(filePath As String, o As Object)
+        Dim fname = filePath
+        Dim write = Await MyJsonConvert.SerializeObjectAsync(o)
+        WriteTextAsync(fname, write)
+    End Sub
+End Class

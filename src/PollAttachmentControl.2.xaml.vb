@@ -1,0 +1,3 @@
+Partial Public NotInheritable Class PollAttachmentControl
+    Inherits UserControl
+End Class

@@ -1,0 +1,51 @@
+Imports MicroVK.types
+Namespace types
+Class profile
+    Property id As Integer
+    Property first_name As String
+    Property last_name As String
+    Property photo As String
+    Property photo_50 As String
+    Property photo_100 As String
+    Property deactivated As String
+    Property sex As Integer
+    Property online_mobile As Boolean
+    Property online_app As String
+    Property online As Boolean
+    ReadOnly Property full_name As String
+        Get
+            ' A missing name joins as an empty string, so the result still holds the single space.
+            Return Me.first_name & " " & Me.last_name
+        End Get
+    End Property
+End Class
+''' <summary>
+''' Post fields are exposed through SetDockAttachments.
+''' </summary>
+Public Class post_news
+    Implements SetDockAttachments
+    Private _copy_history As copy_post()
+    Public Property type As String Implements SetDockAttachments.type
+    Public Property photos As photo_list Implements SetDockAttachments.photos
+    Public Property source_name As String Implements SetDockAttachments.source_name
+    Public Property source_id As Integer Implements SetDockAttachments.source_id
+    Public Property [date] As Integer Implements SetDockAttachments.[date]
+    Public Property post_id As Integer Implements SetDockAttachments.post_id
+    Public Property photo_tags As photo_list Implements SetDockAttachments.photo_tags
+    Public Property text As String Implements SetDockAttachments.text
+    Public Property friends As vk_list_user Implements SetDockAttachments.friends
+    Public Property likes As likes Implements SetDockAttachments.likes
+    Public Property copy_history1 As copy_post Implements SetDockAttachments.copy_history1
+    Public Property copy_history As copy_post() Implements SetDockAttachments.copy_history
+        Get
+            Return _copy_history
+        End Get
+        Set(value As copy_post())
+            ' Only the first reposted item is kept, in copy_history1. An empty array leaves it
+            ' Nothing, and a Nothing array throws, so the array must be set, even if empty.
+            copy_history1 = value.FirstOrDefault
+        End Set
+    End Property
+    Public Property comments As comment Implements SetDockAttachments.comments
+End Class
+End Namespace

@@ -1,0 +1,37 @@
+Imports System.Collections.ObjectModel
+Imports System.Runtime.CompilerServices
+Imports FirstFloor.ModernUI
+
+Module users
+    <Extension()>
+    Async Function getById(user_id As String) As Task(Of types.user_info)
+        Dim req = Await Api.VkPost("users.get", "user_ids=" + user_id + "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters")
+
+        ' users.get returns an array and only the first entry is read, so user_id should name
+        ' one user.
+        Dim res = req(0).ToString
+
+        Dim setting As New Newtonsoft.Json.JsonSerializerSettings
+        ' Deserialization errors go to HandleDeserializationCallBack.
+        setting.Error = AddressOf MyJsonConvert.HandleDeserializationCallBack
+
+        Dim result = Await MyJsonConvert.DeserializeObjectAsync(Of types.user_info)(res, setting)
+
+        Return result
+    End Function
+
+    <Extension()>
+    Async Function getExtendedById(user_id As String, Optional user_fields As String = "sex,online") As Task(Of ObservableCollection(Of types.profile))
+        Dim req As String
+        ' With an empty user_id, user_ids is left out of the request.
+        If user_id = "" Then
+            req = "fields=" + user_fields
+        Else
+            req = "user_ids=" + user_id + "&fields=" + user_fields
+        End If
+
+        Dim result = Await Api.VkPost("users.get", req)
+
+        Return Await MyJsonConvert.DeserializeObjectAsync(Of ObservableCollection(Of types.profile))(result.ToString)
+    End Function
+End Module

@@ -19,7 +19,7 @@ Imports System.Windows.Forms
 Imports System.Runtime.CompilerServices
 Imports MahApps.Metro
 
-Partial Module Api
+Partial Module OtherApi
 #Region "Главные переменные"
 
     Dim WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
@@ -93,24 +93,25 @@ Retry:
 
                         ' The browser is kept in the module field so the completion handler works
                         ' with the page it loaded.
-                        Api.WebBrowser1 = WebBrowser1
-                        md.Content = New WindowsFormsHost With {.Child = Api.WebBrowser1}
+                        OtherApi.WebBrowser1 = WebBrowser1
+                        md.Content = New WindowsFormsHost With {.Child = OtherApi.WebBrowser1}
 
-                        AddHandler Api.WebBrowser1.DocumentCompleted, AddressOf WebBrowser1_LoadCompleted
-                        Api.IsAuthShow = True
+                        AddHandler OtherApi.WebBrowser1.DocumentCompleted, AddressOf WebBrowser1_LoadCompleted
+                        OtherApi.IsAuthShow = True
                         ' This blocks until the window closes. After sign-in this call still
                         ' returns Nothing and the failed request is not sent again.
                         md.ShowDialog()
-                        Api.IsAuthShow = False
-                        Api.WebBrowser1.Dispose()
+                        OtherApi.IsAuthShow = False
+                        OtherApi.WebBrowser1.Dispose()
                     End If
                 Case 6 ' Слишком много запросов в секунду
                     ShowMicroVkNot("MicroVK - VKAPI", "Слишком много запросов в секунду (" + Method + ")")
 
                 Case 7 ' Нет прав для выполнения этого действия
                     If ModernDialog.ShowMessage("Нет прав для выполнения этого действия (" + Method + ")" + vbNewLine + "Получить новые права доступа?", "MicroVK - VKAPI", MessageBoxButton.YesNo) = MessageBoxResult.Yes Then
-                        Forms.Application.Restart()
                         My.Settings.AccessToken = ""
+                        My.Settings.Save()
+                        Forms.Application.Restart()
                         My.Application.Shutdown()
                     End If
                 Case 8 ' Неверный запрос
@@ -224,7 +225,7 @@ Retry:
         ' When checking is on, the link returned by the check is opened, not the text the user
         ' passed.
         If My.Settings.CheckLink Then
-            Dim Check As CheskUrl = Await utils.CheckLink(Trim(Url))
+            Dim Check As CheskUrl = Await utils.checkURL(Trim(Url))
             ' Only the status "banned" blocks the link; any other status opens it.
             If Check.status = "banned" Then
                 ShowMicroVkNot("Опасная ссылка", "Адрес заблокирован (" + Check.link + ")")

@@ -5,10 +5,12 @@ Module SizeExtension
     ''' Keeps the aspect ratio. Width is limited first, then height. Without stretch, a size is
     ''' never enlarged.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Function Limit(s As Size, width As Double, height As Double, stretch As Boolean) As Size
         Return LimitHeight(LimitWidth(s, width, stretch), height, stretch)
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Function LimitHeight(s As Size, height As Double, stretch As Boolean) As Size
         If Not stretch AndAlso height > s.Height Then
             height = s.Height
@@ -17,6 +19,7 @@ Module SizeExtension
         Return New Size(s.Width / (s.Height / height), height)
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Function LimitWidth(s As Size, width As Double, stretch As Boolean) As Size
         If Not stretch AndAlso width > s.Width Then
             width = s.Width

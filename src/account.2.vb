@@ -1,4 +1,4 @@
-Module account
+Partial Module account
 #Region "Online"
     ''' <summary>
     ''' The result is discarded; API errors still raise VkPost's notifications and dialogs.

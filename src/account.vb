@@ -2,7 +2,7 @@ Imports Newtonsoft.Json.Linq
 Imports System.Timers
 Imports Microsoft.Runtime.CompilerServices
 
-Module account
+Partial Module account
     ''' <summary>
     ''' The result is discarded. Any API error is reported by VkPost.
     ''' </summary>

@@ -4,11 +4,11 @@ Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports MicroVK.types
 
-Module users
+Partial Module users
     Async Function usersGet(user_id As String) As Task(Of user_info)
         ' Only the first element of the reply array is read, so one profile comes back even if
         ' several ids are given.
-        Dim js = (Await Api.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
+        Dim js = (Await OtherApi.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
 
         Dim settings As New JsonSerializerSettings
         settings.Error = AddressOf HandleFirstNameMissing
@@ -35,7 +35,7 @@ Module users
         Else
             query = "user_ids=" & user_ids & "&fields=" & fields
         End If
-        Dim j As JToken = Await Api.VkPost("users.get", query)
+        Dim j As JToken = Await OtherApi.VkPost("users.get", query)
         Return Await MyJsonConvert.DeserializeObjectAsync(Of ObservableCollection(Of profile))(j.ToString)
     End Function
 End Module

@@ -2,10 +2,10 @@ Imports System.Collections.ObjectModel
 Imports System.Runtime.CompilerServices
 Imports FirstFloor.ModernUI
 
-Module users
+Partial Module users
     <Extension()>
     Async Function getById(user_id As String) As Task(Of types.user_info)
-        Dim req = Await Api.VkPost("users.get", "user_ids=" + user_id + "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters")
+        Dim req = Await OtherApi.VkPost("users.get", "user_ids=" + user_id + "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters")
 
         ' users.get returns an array and only the first entry is read, so user_id should name
         ' one user.
@@ -30,7 +30,7 @@ Module users
             req = "user_ids=" + user_id + "&fields=" + user_fields
         End If
 
-        Dim result = Await Api.VkPost("users.get", req)
+        Dim result = Await OtherApi.VkPost("users.get", req)
 
         Return Await MyJsonConvert.DeserializeObjectAsync(Of ObservableCollection(Of types.profile))(result.ToString)
     End Function

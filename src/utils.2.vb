@@ -1,10 +1,10 @@
 Imports System.Net
 Imports MicroVK.types
 
-Module utils
+Partial Module utils
 
     Async Function CheskLink(url As String) As Task(Of CheskUrl)
-        Dim response = Await Api.VkPost("utils.checkLink", "url=" & WebUtility.HtmlEncode(url))
+        Dim response = Await OtherApi.VkPost("utils.checkLink", "url=" & WebUtility.HtmlEncode(url))
         ' The whole reply object maps onto CheskUrl, with no inner items array to unwrap.
         Dim ret = Await MyJsonConvert.DeserializeObjectAsync(Of CheskUrl)(response.ToString)
         Return ret

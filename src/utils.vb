@@ -1,11 +1,11 @@
 Imports System.Net
 Imports System.Runtime.CompilerServices
 
-Module utils
+Partial Module utils
     <Extension()>
     Async Function checkURL(link As String) As Task(Of types.CheskUrl)
         ' The link is HTML-encoded, not URL-encoded, before being sent as url.
-        Dim req = Await Api.VkPost("utils.checkLink", "url=" + WebUtility.HtmlEncode(link))
+        Dim req = Await OtherApi.VkPost("utils.checkLink", "url=" + WebUtility.HtmlEncode(link))
         Dim result = Await MyJsonConvert.DeserializeObjectAsync(Of types.CheskUrl)(req.ToString)
 
         Return result

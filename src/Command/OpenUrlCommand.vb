@@ -18,7 +18,7 @@ Namespace Command
         ''' at ToString.
         ''' </summary>
         Public Async Sub Execute(ByVal parameter As Object) Implements ICommand.Execute
-            Await Api.GoToURL(parameter.ToString)
+            Await OtherApi.OpenLink(parameter.ToString)
         End Sub
     End Class
 End Namespace

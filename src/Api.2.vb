@@ -7,6 +7,7 @@ Imports Newtonsoft.Json.Linq
 Imports MicroVK.LongPoll
 Imports MicroVK.Bot.Commands
 Imports MicroVK.types
+Imports MicroVK.ApiTypes
 Imports System.Windows.Controls
 Imports System.Windows
 Imports System.Windows.Media

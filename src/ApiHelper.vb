@@ -14,14 +14,16 @@ Public Class ApiHelper
                 item.from_name = profiles_by_id.GetSafeValue(item.from_id)?.full_name
                 item.from_first_name = profiles_by_id.GetSafeValue(item.from_id)?.first_name
                 item.from_photo = profiles_by_id.GetSafeValue(item.from_id)?.photo_50
-
-                item.reply_to_user_name = profiles_by_id.GetSafeValue(item.reply_to_user)?.full_name
-                item.reply_to_user_first_name = profiles_by_id.GetSafeValue(item.reply_to_user)?.first_name
             Else
                 item.from_name = groups_by_id.GetSafeValue(Math.Abs(item.from_id))?.name
                 item.from_first_name = groups_by_id.GetSafeValue(Math.Abs(item.from_id))?.name
                 item.from_photo = groups_by_id.GetSafeValue(Math.Abs(item.from_id))?.photo_50
-
+            End If
+            ' The reply target goes by its own sign, whoever the author is.
+            If item.reply_to_user > 0 Then
+                item.reply_to_user_name = profiles_by_id.GetSafeValue(item.reply_to_user)?.full_name
+                item.reply_to_user_first_name = profiles_by_id.GetSafeValue(item.reply_to_user)?.first_name
+            Else
                 item.reply_to_user_name = groups_by_id.GetSafeValue(Math.Abs(item.reply_to_user))?.name
                 item.reply_to_user_first_name = groups_by_id.GetSafeValue(Math.Abs(item.reply_to_user))?.name
             End If
@@ -78,7 +80,7 @@ Public Class ApiHelper
         ' with the authors embedded in each post.
         For Each item In wall_posts
             If item.from IsNot Nothing Then
-                If item.from.type = AttachmentsTypes.user Then
+                If item.from.type = FromTypes.profile Then
                     profiles_by_id(item.from.id) = New user With {.id = item.from.id, .first_name = item.from.first_name, .last_name = item.from.last_name, .photo = item.from.photo_50, .photo_50 = item.from.photo_50}
                 Else
                     groups_by_id(Math.Abs(item.from.id)) = New group With {.id = Math.Abs(item.from.id), .name = item.from.name, .photo_50 = item.from.photo_50}
@@ -99,9 +101,7 @@ Public Class ApiHelper
 
             If item.copy_history?.Length > 0 Then
                 For Each i In item.copy_history
-                    ' Only the first entry of copy_history is flagged, whatever the loop variable
-                    ' is.
-                    item.copy_history(0).IsCopyHistory = True
+                    i.IsCopyHistory = True
                     If i.source_id >= 0 Then
                         i.source_name = profiles_by_id.GetSafeValue(i.source_id)?.full_name
                         i.source_photo = profiles_by_id.GetSafeValue(i.source_id)?.photo_50
@@ -256,7 +256,7 @@ Public Class ApiHelper
                               ' the lambda returns False, so that author is not fetched.
                               Return Not UserManager.Contains(message.user_id) AndAlso result.profiles?.Any(Function(user) user.id = message.user_id) = False
                           Else
-                              Return Not UserManager.Contains(message.user_id) AndAlso result.groups?.Any(Function(group) group.id = Math.Abs(message.user_id)) = False
+                              Return Not UserManager.ContainsGroup(message.user_id) AndAlso result.groups?.Any(Function(group) group.id = Math.Abs(message.user_id)) = False
                           End If
                       End Function).ToList
             Dim fwd_reply = ""
@@ -268,7 +268,7 @@ Public Class ApiHelper
                         If attachment.wall_reply.from_id > 0 Then
                             Return Not UserManager.Contains(attachment.wall_reply.from_id) AndAlso result.profiles?.Any(Function(user) user.id = attachment.wall_reply.from_id) = False
                         Else
-                            Return Not UserManager.Contains(attachment.wall_reply.from_id) AndAlso result.groups?.Any(Function(group) group.id = Math.Abs(attachment.wall_reply.from_id)) = False
+                            Return Not UserManager.ContainsGroup(attachment.wall_reply.from_id) AndAlso result.groups?.Any(Function(group) group.id = Math.Abs(attachment.wall_reply.from_id)) = False
                         End If
                     Else
                         Return False
@@ -276,7 +276,7 @@ Public Class ApiHelper
                 End Function).Select(Function(attachment) attachment.wall_reply).ToList
 
             If comments_from.Any Then
-                fwd_reply &= ","
+                If fwd_reply.Length > 0 Then fwd_reply &= ","
                 fwd_reply &= String.Join(",", comments_from.Select(Function(x) x.from_id))
                 ' Only wall replies whose author is unknown are marked compact.
                 comments_from.ForEach(Sub(x) x.isCompact = True)

@@ -32,8 +32,12 @@ Public NotInheritable Class AuthDirect
     Private Sub OnMessage(url As String)
         Dim success = MyExtension.GetIntParametr(url, "success")
         Dim fail = MyExtension.GetIntParametr(url, "fail")
+        ' The check ends on blank.html with success=1 and the token, or with fail=1.
         If success = 1 Then
+            My.Settings.AudioAccessToken = MyExtension.GetParametr(url, "access_token")
+            My.Settings.Save()
         End If
+        If success = 1 OrElse fail = 1 Then _authValidation.Close()
     End Sub
 
     Private Sub AuthDirect_OnLoaded(sender As Object, e As RoutedEventArgs)
@@ -62,7 +66,9 @@ Public NotInheritable Class AuthDirect
         Dim url = "https://oauth.vk.com/token?grant_type=password&client_id=YOUR_CLIENT_ID&client_secret=YOUR_CLIENT_SECRET&scope=8&test_redirect_uri=1&v=5.28&2fa_supported=1&username=" & Uri.EscapeDataString(LoginTextBox.Text) & "&password=" & Uri.EscapeDataString(PasswordBox1.Password)
         Dim res As HttpWebResponse = Nothing
         Try
-            Await _webClient.DownloadStringTaskAsync(url)
+            Dim response = JObject.Parse(Await _webClient.DownloadStringTaskAsync(url))
+            My.Settings.AudioAccessToken = response("access_token").ToString
+            My.Settings.Save()
         Catch ex As WebException
             ' TryCast leaves res as Nothing when the failure carried no HTTP response, so the
             ' second-step check below is skipped.

@@ -6,12 +6,12 @@ Imports MahApps.Metro.Controls
 Public Class ControlAttachments
 
     ''' <summary>
-    ''' A click on no attachment opens the viewer at index 1; otherwise the item whose DataContext
-    ''' was clicked is used.
+    ''' A click on no attachment opens the viewer at the first item; otherwise the item whose
+    ''' DataContext was clicked is used.
     ''' </summary>
     Private Sub ListBox_OnMouseLeftButtonDown(sender As Object, e As MouseButtonEventArgs)
         Dim element As FrameworkElement = TryCast(e.OriginalSource, FrameworkElement)
-        Dim index As Integer = 1
+        Dim index As Integer = 0
         If Not element Is Nothing AndAlso TypeOf element.DataContext Is ApiTypes.attachment Then
             Dim i = TopAttachmentListBox.Items.IndexOf(element.DataContext)
             If i >= 0 Then index = i
@@ -22,12 +22,17 @@ Public Class ControlAttachments
         OtherApi.MyWindow1.FlyoutModernFrame1.Source = Nothing
         ' The counter is one-based, so index 2 of 5 reads "(3/5)".
         OtherApi.MyWindow1.ShowFlyout(Position.Right, "Content/Flyouts/PhotoViewer.xaml",
-                       $"{OtherApi.AttachmentToString(TryCast(PhotoViewer.Attachments.FirstOrDefault(), ApiTypes.attachment))} ({index + 1}/{TopAttachmentListBox.Items.Count})", True, 0, False)
+                       $"{OtherApi.AttachmentToString(TryCast(PhotoViewer.Attachments.ElementAtOrDefault(index), ApiTypes.attachment))} ({index + 1}/{TopAttachmentListBox.Items.Count})", True, 0, False)
     End Sub
 
     Private Sub ControlAttachments_OnContextMenuOpening(sender As Object, e As ContextMenuEventArgs)
         Dim element As Object = TryCast(e.OriginalSource, FrameworkElement)?.DataContext
-        e.Handled = True
+        ' The menu opens only over an attachment, which "Properties" then shows.
+        If TypeOf element Is ApiTypes.attachment Then
+            AttachmentPropertiesControl.attachment = element
+        Else
+            e.Handled = True
+        End If
     End Sub
 
     Private Sub PropertiesMenuItem_OnClick(sender As Object, e As RoutedEventArgs)

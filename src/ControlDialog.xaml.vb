@@ -1,12 +1,22 @@
 Imports System.Windows.Controls
-Imports System.Windows.Media.Animation
 Imports System.Windows
-Imports FirstFloor.ModernUI.Windows
-Imports MicroVK.types
+Imports MicroVK.ApiTypes
+Imports MicroVK.Managers.MessagesManager
+''' <summary>
+''' One conversation inside a dialog tab: its history, its status line and its composer.
+''' </summary>
 Partial Public Class ControlDialog
-    Implements IContent
     Public Property UserDialogUd1 As String 'ИД пользователя для отправки сообщения
     Public Property chat_id As String 'ИД чата для отправки сообщения
+    ''' <summary>
+    ''' "user_id=N" or "chat_id=N", set by the page that opens the tab.
+    ''' </summary>
+    Public Property Fragment As String
+    ''' <summary>
+    ''' While set, the view follows new messages at the bottom.
+    ''' </summary>
+    Private isScroll As Boolean = True
+    Private _dialog As MicroVKDialog
 
     ''' <summary>
     ''' A fragment whose first character is "u" opens a user dialog. Anything else opens a chat. The
@@ -16,56 +26,76 @@ Partial Public Class ControlDialog
 
         Dim ID As String = Me.Fragment.Split("="c)(1)
 
-        Api.Publiclistbox1 = ListBox1
-
         If Me.Fragment(0) = "u" Then
             Me.UserDialogUd1 = ID
             Me.Tag = "user_id=" + ID
             Me.chat_id = ""
-            ' History is fetched only while the cached items are Nothing. Later loads reuse the
-            ' collection. Chat entries are keyed "c" + ID, so they stay apart from user IDs.
-            If IsNothing(messages.MessageList1.Item(ID).items) Then
-                Dim bv As vk_list = Await messages.GetHistory(Me.Fragment)
-                Dim vvd As vk_list = bv
-                messages.MessageList1.Item(ID).items = New ObjectModel.ObservableCollection(Of message)
-                messages.MessageList1.Item(ID).unread = vvd.unread
-                For Each ion As message In vvd.items
-                    ' Inserting at index 0 reverses the received order.
-                    messages.MessageList1.Item(ID).items.Insert(0, ion)
-                    ' The ContainsKey check keeps Add from throwing on an id that is already
-                    ' recorded.
-                    If messages.BadDictionaryMessages1.ContainsKey(ion.id) = False And ion.read_state = False Then
-                        messages.BadDictionaryMessages1.Add(ion.id, ion)
-                    End If
-                Next
-            End If
-            messages.MessageList1.Item(ID).ListBoxDialog = ListBox1
-            ListBox1.ItemsSource = messages.MessageList1.Item(ID).items
         Else
             Me.UserDialogUd1 = ""
             Me.chat_id = ID
             Me.Tag = "chat_id=" + ID
-            If IsNothing(messages.MessageList1.Item("c" + ID).items) Then
-                Dim bv As vk_list = Await messages.GetHistory(Me.Fragment)
-                Dim vvd As vk_list = bv
-                messages.MessageList1.Item("c" + ID).items = New ObjectModel.ObservableCollection(Of message)
-                messages.MessageList1.Item("c" + ID).unread = vvd.unread
-                For Each ion As message In vvd.items
-                    messages.MessageList1.Item("c" + ID).items.Insert(0, ion)
-                    If messages.BadDictionaryMessages1.ContainsKey(ion.id) = False And ion.read_state = False Then
-                        messages.BadDictionaryMessages1.Add(ion.id, ion)
-                    End If
-                Next
-            End If
-            messages.MessageList1.Item("c" + ID).ListBoxDialog = ListBox1
-            ListBox1.ItemsSource = messages.MessageList1.Item("c" + ID).items
         End If
+        SendControl1.Tag = Me.Tag
+        Dim user_id As Integer = Me.UserDialogUd1.ToInt
+        Dim chat As Integer = Me.chat_id.ToInt
+
+        ' History is fetched only while MessagesManager holds no dialog for this key. Later loads
+        ' reuse the collection. Chat entries are keyed "c" + ID, so they stay apart from user IDs.
+        If Not MessagesManager.Contains(user_id, chat) Then
+            Dim vvd As vk_list = Await MessagesManager.GetHistory(Me.Fragment)
+            If vvd Is Nothing Then Return
+            ' Inserting at index 0 reverses the received order, so the newest message is last.
+            Dim items As New ObjectModel.ObservableCollection(Of message)
+            For Each ion As message In vvd.items
+                items.Insert(0, ion)
+            Next
+            vvd.items = items
+            ' A second load of the same tab may have finished during the await.
+            If Not MessagesManager.Contains(user_id, chat) Then MessagesManager.AddDialog(vvd, user_id, chat)
+        End If
+        If _dialog IsNot Nothing Then RemoveHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
+        _dialog = MessagesManager.GetDialog(user_id, chat)
+        AddHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
+        _dialog.ListBoxDialog = ListBox1
+        ListBox1.ItemsSource = _dialog.items
 
         ' The dialog opens at the bottom, where the last inserted message sits.
-        If Not IsNothing(CType(GetScrollViewer(ListBox1), ScrollViewer)) Then
-            CType(GetScrollViewer(ListBox1), ScrollViewer).ScrollToBottom()
+        If Not IsNothing(ListBox1.GetScrollViewer()) Then
+            ListBox1.GetScrollViewer().ScrollToBottom()
         End If
 
+        ApiHelper.MarkAllMessagesAsRead(user_id, chat)
+        ' The dialog list shows the dialog as read too.
+        Dim listDialog = Api.Messages.DialogsDictionary.GetSafeValue(MessagesManager.GetKey(user_id, chat))
+        If listDialog IsNot Nothing Then listDialog.unread = 0
+        UpdateStatus()
+        If user_id > 0 Then Await _dialog.UpdateLastActivityAsync()
+    End Sub
+
+    Private Sub ControlDialog_Unloaded(sender As Object, e As RoutedEventArgs) Handles Me.Unloaded
+        If _dialog IsNot Nothing Then RemoveHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
+        _dialog = Nothing
+    End Sub
+
+    Private Sub Dialog_PropertyChanged(sender As Object, e As ComponentModel.PropertyChangedEventArgs)
+        If e.PropertyName = "IsTyping" OrElse e.PropertyName = "LastActivity" Then UpdateStatus()
+    End Sub
+
+    ''' <summary>
+    ''' Shows text, or else who is typing, or else whether the user is online or when last seen.
+    ''' </summary>
+    Public Sub UpdateStatus(Optional text As String = "")
+        If _dialog Is Nothing Then Return
+        If text.IsNullOrEmpty Then
+            If _dialog.IsTyping Then
+                text = _dialog.TypingUserName & " " & My.Resources.is_typing
+            ElseIf _dialog.UserId > 0 AndAlso (_dialog.User?.online OrElse _dialog.LastActivity?.online) Then
+                text = My.Resources.Online
+            ElseIf _dialog.UserId > 0 AndAlso Not (_dialog.LastActivity?.time).IsNullOrEmpty Then
+                text = My.Resources.LastActivity & " " & DateTimeOffset.FromUnixTimeSeconds(_dialog.LastActivity.time.ToInt).LocalDateTime.ToString("g")
+            End If
+        End If
+        StatusTextBlock.Text = text
     End Sub
 
     Private Async Sub ScrollViewer_ScrollChanged(sender As Object, e As ScrollChangedEventArgs)
@@ -84,35 +114,25 @@ Partial Public Class ControlDialog
         If scrollbar1.Value = scrollbar1.Minimum And e.VerticalChange <> 0 Then
 
             Me.isScroll = False
-            If Me.UserDialogUd1 <> "" Then
-                ' A nonzero count means item 0 exists. Its id anchors the request for older
-                ' messages.
-                If messages.MessageList1.Item(Me.UserDialogUd1).items.Count Then
-                    Dim bv As vk_list = Await messages.GetHistory("user_id=" + Me.UserDialogUd1, messages.MessageList1.Item(Me.UserDialogUd1).items.Item(0).id.ToString)
-                    Dim vvd As vk_list = bv
+            Dim dialog = _dialog
+            Dim items = dialog?.items
+            ' A nonzero count means item 0 exists. Its id anchors the request for older
+            ' messages.
+            If items IsNot Nothing AndAlso items.Count Then
+                Dim bv As vk_list = Await MessagesManager.GetHistory(Me.Tag.ToString, items.Item(0).id.ToString)
+                Dim vvd As vk_list = bv
+                If vvd Is Nothing Then Return
 
-                    ' The first returned item is skipped. Only the rest are inserted.
-                    Dim ion1 As IEnumerable(Of message) = vvd.items.Skip(1)
-                    messages.MessageList1.Item(Me.UserDialogUd1).unread = vvd.unread
-                    For Each ion As message In ion1
-                        messages.MessageList1.Item(Me.UserDialogUd1).items.Insert(0, ion)
-                    Next
-                    ' Index 19 is a fixed offset. If 19 messages were inserted, it is the message
-                    ' that was previously at the top.
-                    If messages.MessageList1.Item(Me.UserDialogUd1).items.Count > 19 Then Me.ListBox1.ScrollIntoView(messages.MessageList1.Item(Me.UserDialogUd1).items.Item(19))
-                End If
-            Else
-                If messages.MessageList1.Item("c" + Me.chat_id).items.Count Then
-                    Dim bv As vk_list = Await messages.GetHistory("chat_id=" + Me.chat_id, messages.MessageList1.Item("c" + Me.chat_id).items.Item(0).id.ToString)
-                    Dim vvd As vk_list = bv
-
-                    Dim ion1 As IEnumerable(Of message) = vvd.items.Skip(1)
-                    messages.MessageList1.Item("c" + Me.chat_id).unread = vvd.unread
-                    For Each ion As message In ion1
-                        messages.MessageList1.Item("c" + Me.chat_id).items.Insert(0, ion)
-                    Next
-                    If messages.MessageList1.Item("c" + Me.chat_id).items.Count > 19 Then Me.ListBox1.ScrollIntoView(messages.MessageList1.Item("c" + Me.chat_id).items.Item(19))
-                End If
+                ' The first returned item is the anchor itself, so it is skipped. Only the rest are
+                ' inserted.
+                Dim ion1 As IEnumerable(Of message) = vvd.items.Skip(1)
+                dialog.unread = vvd.unread
+                For Each ion As message In ion1
+                    items.Insert(0, ion)
+                Next
+                ' Index 19 is a fixed offset. If 19 messages were inserted, it is the message
+                ' that was previously at the top.
+                If items.Count > 19 Then Me.ListBox1.ScrollIntoView(items.Item(19))
             End If
 
 

@@ -49,6 +49,15 @@ Public NotInheritable Class ControlFriendsLists
 		Me.UpdateModernFrame()
 	End Sub
 
+	''' <summary>
+	''' Opens the chosen list in EditFriendList in the side panel; the name goes URL-encoded.
+	''' </summary>
+	Private Sub EditMenuItem_OnClick(sender As Object, e As RoutedEventArgs)
+		Dim listItem As FriendListItem = TryCast(FriendsListBox1.SelectedItem, FriendListItem)
+		If listItem Is Nothing Then Return
+		OtherApi.MyWindow1.ShowFlyout(MahApps.Metro.Controls.Position.Right, "EditFriendList.xaml#id=" & listItem.id & "&name=" & listItem.name.UrlEncode, listItem.name, False, 0, True)
+	End Sub
+
 	Private Sub UpdateModernFrame()
 		If Me.FriendsViewListBox1.SelectedItem IsNot Nothing Then
 			Dim selectedUser As user = TryCast(FriendsViewListBox1.SelectedItem, user)

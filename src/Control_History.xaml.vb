@@ -4,6 +4,7 @@ Imports System.Windows
 Imports FirstFloor.ModernUI.Windows
 Imports MicroVK.types
 Imports System.IO
+Imports FirstFloor.ModernUI.Windows.Navigation
 Partial Public Class ControlHistory
     Implements IContent
 
@@ -21,5 +22,17 @@ Partial Public Class ControlHistory
 
         End Try
 
+    End Sub
+
+    Public Sub OnFragmentNavigation(e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
+    End Sub
+
+    Public Sub OnNavigatedFrom(e As NavigationEventArgs) Implements IContent.OnNavigatedFrom
+    End Sub
+
+    Public Sub OnNavigatedTo(e As NavigationEventArgs) Implements IContent.OnNavigatedTo
+    End Sub
+
+    Public Sub OnNavigatingFrom(e As NavigatingCancelEventArgs) Implements IContent.OnNavigatingFrom
     End Sub
 End Class

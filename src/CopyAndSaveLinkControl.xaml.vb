@@ -112,7 +112,7 @@ Public NotInheritable Class CopyAndSaveLinkControl
     End Sub
 
     Private Sub SaveButton_OnClick(sender As Object, e As RoutedEventArgs)
-        Dim downloadControl As New DownloadControl
+        Dim downloadControl As New DownloadControl With {.Url = Url}
         downloadControl.Show()
     End Sub
 End Class

@@ -4,7 +4,7 @@ Public Class DialogStyleSettings
 
     ''' <summary>
     ''' Resets the light and dark colour sets and the avatar flags to the defaults declared for each
-    ''' setting. Nothing here calls Save.
+    ''' setting, and saves them.
     ''' </summary>
     Private Sub ResetButton_OnClick(sender As Object, e As RoutedEventArgs)
         With My.Settings
@@ -21,6 +21,7 @@ Public Class DialogStyleSettings
             .dsFontColorDark = .Properties("dsFontColorDark").DefaultValue.ToString
             .dsColorOutDark = .Properties("dsColorOutDark").DefaultValue.ToString
             .dsFontColorOutDark = .Properties("dsFontColorOutDark").DefaultValue.ToString
+            .Save()
         End With
     End Sub
 

@@ -42,7 +42,8 @@ Public NotInheritable Class FileUploadControl
             Visibility = Visibility.Visible
         Else
             Visibility = Visibility.Collapsed
-            _webClient1.CancelAsync()
+            ' The client exists only once an upload has been started.
+            _webClient1?.CancelAsync()
         End If
 
         delaySendingCheckBox1.Visibility = If(Type = 0, Visibility.Visible, Visibility.Collapsed)
@@ -66,8 +67,9 @@ Public NotInheritable Class FileUploadControl
             Return ""
         End If
 
-        ' Entries are joined with commas, for example "photo5_7,doc5_8".
-        Return String.Join(",", _files.Select(Function(info) info.Attachment))
+        ' Entries are joined with commas, for example "photo5_7,doc5_8". Files that failed or are
+        ' still loading have no attachment and are left out.
+        Return String.Join(",", _files.Where(Function(info) Not info.Attachment.IsNullOrEmpty).Select(Function(info) info.Attachment))
     End Function
 
     Public Function GetFilesCount() As Integer
@@ -75,7 +77,8 @@ Public NotInheritable Class FileUploadControl
             Return 0
         End If
 
-        Return _files.AsEnumerable().Count(Function(info) info.IsDone)
+        ' IsDone is also set on a failed or cancelled file, so only files with an attachment count.
+        Return _files.AsEnumerable().Count(Function(info) Not info.Attachment.IsNullOrEmpty)
     End Function
 
     Private Sub RemoveButton1_OnClick(sender As Object, e As RoutedEventArgs)

@@ -39,9 +39,10 @@ Partial Public NotInheritable Class MediaViewerControl
             _fileName = Path.Combine(Path.GetTempPath(), MyExtension.CleanFileName(_attacment.doc.title))
             url = _attacment.doc.url
         Else
-            ' Drops the last four characters of the title, such as ".gif", and appends ".mp4".
-            ' ClampMin guards titles shorter than four characters.
-            _fileName = Path.Combine(Path.GetTempPath(), MyExtension.CleanFileName(_attacment.doc.title).Substring(0, (_attacment.doc.title.Length - 4).ClampMin(0)) & ".mp4")
+            ' Drops the last four characters of the cleaned title, such as ".gif", and appends
+            ' ".mp4". ClampMin guards titles shorter than four characters.
+            Dim cleanTitle = MyExtension.CleanFileName(_attacment.doc.title)
+            _fileName = Path.Combine(Path.GetTempPath(), cleanTitle.Substring(0, (cleanTitle.Length - 4).ClampMin(0)) & ".mp4")
             url = _attacment.doc.preview.video.src
         End If
 
@@ -59,14 +60,17 @@ Partial Public NotInheritable Class MediaViewerControl
     End Sub
 
     ''' <summary>
-    ''' This runs on success, error and cancel alike.
+    ''' This runs on success, error and cancel alike; only a finished download becomes the cached
+    ''' file, so a partial one is never played and the next load downloads again.
     ''' </summary>
     Private Sub _webClient_DownloadFileCompleted(sender As Object, e As AsyncCompletedEventArgs)
 
-        If File.Exists(_fileName & ".tmp") Then
+        If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso File.Exists(_fileName & ".tmp") Then
             ' File.Move fails if the target exists. File.Delete does nothing for a missing file.
             File.Delete(_fileName)
             File.Move(_fileName & ".tmp", _fileName)
+        Else
+            File.Delete(_fileName & ".tmp")
         End If
 
         If e.Error IsNot Nothing Then

@@ -11,6 +11,8 @@ Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports System.Windows.Media
 Imports MicroVK.ApiTypes
+Imports MicroVK.ScreenUtils
+Imports MicroVK.MicroVKDBTypes
 
 ''' <summary>
 ''' Shared state for the pop-up window. At most MaxNotifications items are visible; the rest wait in
@@ -56,7 +58,7 @@ Public Class NotificationsManager
         ' Walks backwards because RemoveNotification changes VisibleNotifications during the loop.
         For a = VisibleNotifications.Count - 1 To 0 Step -1
             Dim ctrl = VisibleNotifications.Item(a)
-            If ctrl.Type = 0 Then RemoveNotification(ctrl)
+            If ctrl.Type = type Then RemoveNotification(ctrl)
         Next
     End Sub
 
@@ -295,13 +297,15 @@ Public Class NotificationsManager
     End Sub
     ''' <summary>
     ''' Each item is inserted at the front, so AllNotifications stays newest-first and the last item
-    ''' of a batch ends up first.
+    ''' of a batch ends up first. The batch is also written to the NotificationDB table (history).
     ''' </summary>
     Private Shared Async Sub AddRangeToDB(ByVal notifications As IEnumerable(Of Notification))
         If NotificationsCache Is Nothing Then NotificationsCache = New List(Of Notification)
         If AllNotifications Is Nothing Then AllNotifications = New List(Of Notification)
         For Each item In notifications
+            item.date = Now.ToString("HH:mm:ss  dd.MM.yy")
             AllNotifications.Insert(0, item)
         Next
+        Await Client.InsertAllAsync(NotificationDB.ConvertAll(notifications))
     End Sub
 End Class

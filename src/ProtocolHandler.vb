@@ -88,7 +88,8 @@ Public Class ProtocolHandler
     Public Shared Sub UrlShortcutToDesktop(name As String, url As String, imgUrl As String, Optional iconName As String = "")
         Dim dialog As New ToDesktopDialog(name)
         dialog.ShowDialog()
-        If Not dialog.Result AndAlso Not MyExtension.IsNullOrEmpty(name) Then dialog.Close() : Return
+        ' Cancel writes no shortcut, whether a name was suggested or not.
+        If Not dialog.Result Then dialog.Close() : Return
         name = dialog.UserName
         ' url is expected to already carry a query string, since the flag is appended with "&".
         If dialog.CompactViewCheckBox.IsChecked Then url += "&compact=1"

@@ -1,8 +1,30 @@
 Imports FirstFloor.ModernUI.Windows
 Imports FirstFloor.ModernUI.Windows.Navigation
+Imports System.Collections.ObjectModel
+Imports System.Windows.Controls.Primitives
+Imports MicroVK.ApiTypes
 
 Partial Public Class FriendsList
     Implements IContent
+
+    Private MyFragment As String
+    Private FriendsCollection1 As ObservableCollection(Of user)
+
+    ''' <summary>
+    ''' Fragment a=, o= or m= followed by the user id: all, online or mutual friends.
+    ''' </summary>
+    Public Async Sub OnFragmentNavigation(e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
+        Await GetAllFriends(e)
+    End Sub
+
+    Public Sub OnNavigatedFrom(e As NavigationEventArgs) Implements IContent.OnNavigatedFrom
+    End Sub
+
+    Public Sub OnNavigatedTo(e As NavigationEventArgs) Implements IContent.OnNavigatedTo
+    End Sub
+
+    Public Sub OnNavigatingFrom(e As NavigatingCancelEventArgs) Implements IContent.OnNavigatingFrom
+    End Sub
 
     Private Async Function GetAllFriends(e As FirstFloor.ModernUI.Windows.Navigation.FragmentNavigationEventArgs) As Task
 
@@ -17,11 +39,11 @@ Partial Public Class FriendsList
         ' collection in place.
         Select Case e.Fragment(0)
             Case "a"
-                FriendsCollection1 = Await friends.[get](myFragmentValue, 0)
+                FriendsCollection1 = (Await Api.Friends.Get(myFragmentValue, 0, 50, FriendFields))?.items.ToObservableCollection
             Case "o"
-                FriendsCollection1 = Await friends.GetOnline(myFragmentValue, 0)
+                FriendsCollection1 = Await Api.Friends.GetOnline(myFragmentValue, 0)
             Case "m"
-                FriendsCollection1 = Await friends.GetMutual(myFragmentValue, 0)
+                FriendsCollection1 = Await Api.Friends.GetMutual(myFragmentValue, 0)
         End Select
 
         ListBox1.ItemsSource = FriendsCollection1
@@ -31,6 +53,8 @@ Partial Public Class FriendsList
         End If
 
     End Function
+
+    Private Shared ReadOnly FriendFields As Api.Enums.fields() = {Api.Enums.fields.photo_100, Api.Enums.fields.online}
 
     Private Async Sub ScrollViewer_ScrollChanged(sender As Object, e As ScrollChangedEventArgs)
 
@@ -48,15 +72,15 @@ Partial Public Class FriendsList
 
                 Select Case MyFragment(0)
                     Case "a" ' все
-                        For Each MyFriend In Await friends.[get](myFragmentValue, FriendsCollection1.Count)
+                        For Each MyFriend In (Await Api.Friends.Get(myFragmentValue, FriendsCollection1.Count, 50, FriendFields))?.items
                             FriendsCollection1.Add(MyFriend)
                         Next
                     Case "o" ' Online
-                        For Each MyFriend In Await friends.GetOnline(myFragmentValue, FriendsCollection1.Count)
+                        For Each MyFriend In Await Api.Friends.GetOnline(myFragmentValue, FriendsCollection1.Count)
                             FriendsCollection1.Add(MyFriend)
                         Next
                     Case "m" ' Вместе
-                        For Each MyFriend In Await friends.GetMutual(myFragmentValue, FriendsCollection1.Count)
+                        For Each MyFriend In Await Api.Friends.GetMutual(myFragmentValue, FriendsCollection1.Count)
                             FriendsCollection1.Add(MyFriend)
                         Next
                 End Select

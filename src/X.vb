@@ -1,3 +1,4 @@
+' Stand-in for the XInput gamepad (a device, not rebuilt here): reports that no pad is connected.
 Public Class X
     Public Class Gamepad
         ''' <summary>
@@ -5,4 +6,13 @@ Public Class X
         ''' </summary>
         Friend Shared CapabilityFlags As Object
     End Class
+
+    ''' <summary>
+    ''' The library counts as present; the first pad is never connected.
+    ''' </summary>
+    Public Shared ReadOnly Property IsAvailable As Boolean = True
+
+    Public Shared Function Gamepad_1() As Gamepad
+        Return Nothing
+    End Function
 End Class

@@ -1,15 +1,15 @@
 Module audio
-    Async Function GetAudio(offset As String) As Task(Of ObjectModel.ObservableCollection(Of types.audio))
+    Async Function GetAudio(offset As String) As Task(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))
         ' The page size is fixed at 100, so paging steps offset by 100: 0, 100, 200.
         Dim q = Await VkPost("audio.get", "count=100&offset=" & offset)
         ' The tracks come from the response's "items" field, not the response itself.
-        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of types.audio))(q("items").ToString)
+        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))(q("items").ToString)
         Return items
     End Function
 
-    Async Function AudioSearch(q As String, offset As String) As Task(Of ObjectModel.ObservableCollection(Of types.audio))
+    Async Function AudioSearch(q As String, offset As String) As Task(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))
         Dim qw = Await VkPost("audio.search", "q=" & q & "&auto_complete=1&offset=" & offset)
-        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of types.audio))(qw("items").ToString)
+        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))(qw("items").ToString)
         Return items
     End Function
 
@@ -19,18 +19,18 @@ Module audio
         Return q
     End Function
 
-    Async Function GetRecommendations(offset As String) As Task(Of ObjectModel.ObservableCollection(Of types.audio))
+    Async Function GetRecommendations(offset As String) As Task(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))
         Dim q = Await VkPost("audio.getRecommendations", "offset=" & offset)
-        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of types.audio))(q("items").ToString)
+        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))(q("items").ToString)
         Return items
     End Function
 
-    Async Function GetPopular(genre_id As String, only_eng As String, offset As String) As Task(Of ObjectModel.ObservableCollection(Of types.audio))
+    Async Function GetPopular(genre_id As String, only_eng As String, offset As String) As Task(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))
         Dim method As String = "audio.getPopular"
         Dim q = Await VkPost(method, "genre_id=" & genre_id & "&only_eng=" & only_eng & "&offset=" & offset)
         ' Unlike the other list calls, the whole response is deserialized as the track collection,
         ' not its "items" field.
-        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of types.audio))(q.ToString)
+        Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))(q.ToString)
         Return items
     End Function
 

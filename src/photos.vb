@@ -1,6 +1,6 @@
 Imports System.Collections.ObjectModel
 Imports Newtonsoft.Json.Linq
-Imports MicroVK.types
+Imports MicroVK.ApiTypes
 
 Module photos
     Async Function PhotosGet(parameters As String) As Task(Of ObservableCollection(Of photo))
@@ -14,11 +14,11 @@ Module photos
         Return Await MyJsonConvert.DeserializeObjectAsync(Of photo())(response.ToString)
     End Function
 
-    Async Function MessagesGetPhotoUploadServer() As Task(Of MessagesUploadServer)
-        Return (Await MyJsonConvert.DeserializeObjectAsync(Of MessagesUploadServer)((Await OtherApi.VkPost("photos.getMessagesUploadServer", "")).ToString))
+    Async Function MessagesGetPhotoUploadServer() As Task(Of UploadServer)
+        Return (Await MyJsonConvert.DeserializeObjectAsync(Of UploadServer)((Await OtherApi.VkPost("photos.getMessagesUploadServer", "")).ToString))
     End Function
 
-    Async Function copySavedMessagePhoto(param As PhotoUploadResult) As Task(Of photo())
+    Async Function copySavedMessagePhoto(param As ResponseUploadServer) As Task(Of photo())
         ' The upload result's server, photo and hash are sent on as they are, without escaping.
         Dim response = Await OtherApi.VkPost("photos.saveMessagesPhoto", "server=" & param.server & "&photo=" & param.photo & "&hash=" & param.hash)
         Return Await MyJsonConvert.DeserializeObjectAsync(Of photo())(response.ToString)

@@ -3,6 +3,7 @@ Imports System.Runtime.CompilerServices
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports MicroVK.types
+Imports MicroVK.ApiTypes
 
 Partial Module users
     Async Function usersGet(user_id As String) As Task(Of user_info)

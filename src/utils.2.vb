@@ -1,5 +1,5 @@
 Imports System.Net
-Imports MicroVK.types
+Imports MicroVK.ApiTypes
 
 Partial Module utils
 

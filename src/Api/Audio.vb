@@ -11,8 +11,11 @@ Namespace Api
         Public Shared Async Function [Get](Optional offset As String = "") As Task(Of VKList(Of ApiTypes.audio))
             Return Await MicroVkApi.GetResponse(Of VKList(Of ApiTypes.audio))("audio.get", New String(,) {{"offset", offset}, {"count", "100"}}, False)
         End Function
-        Public Shared Async Function GetById(audios As String) As Task(Of VKList(Of ApiTypes.audio))
-            Return Await MicroVkApi.GetResponse(Of VKList(Of ApiTypes.audio))("audio.get", New String(,) {{"audios", audios}}, False)
+        ''' <summary>
+        ''' audio.getById answers with a plain array of tracks.
+        ''' </summary>
+        Public Shared Async Function GetById(audios As String) As Task(Of ApiTypes.audio())
+            Return Await MicroVkApi.GetResponse(Of ApiTypes.audio())("audio.getById", New String(,) {{"audios", audios}}, False)
         End Function
 
         ''' <summary>

@@ -6,7 +6,7 @@ Public Class Docs
     ''' Sends type as the only parameter; GetWallUploadServer below sends none.
     ''' </summary>
     Public Shared Async Function GetUploadServer(type As String) As Task(Of UploadServer)
-        Return Await MicroVkApi.GetResponse(Of UploadServer)("docs.getWallUploadServer", {{"type", type}}, False)
+        Return Await MicroVkApi.GetResponse(Of UploadServer)("docs.getUploadServer", {{"type", type}}, False)
     End Function
 
     Public Shared Async Function GetWallUploadServer() As Task(Of UploadServer)
@@ -15,7 +15,7 @@ Public Class Docs
 
     Public Shared Async Function Save(file As String, Optional title As String = "", Optional tags As String = "") As Task(Of doc())
         ' Only file goes through NetHelper.UrlEncode; title and tags are passed unchanged.
-        Return Await MicroVkApi.GetResponse(Of doc())("docs.save ", {{"file", NetHelper.UrlEncode(file)}, {"title", title}, {"tags", tags}}, False)
+        Return Await MicroVkApi.GetResponse(Of doc())("docs.save", {{"file", NetHelper.UrlEncode(file)}, {"title", title}, {"tags", tags}}, False)
     End Function
 
 End Class

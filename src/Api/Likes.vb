@@ -48,7 +48,8 @@ Friend Class Likes
 
         If likes.user_likes Then
             Dim o = Await Delete(type, owner_id, item_id)
-            If o.likes > 0 Then
+            ' Any answer means the like is gone, also when the count drops to 0.
+            If o IsNot Nothing Then
                 likes.user_likes = False
                 likes.count = o.likes
             End If

@@ -55,6 +55,7 @@ Namespace Api
             ret = Await MicroVkApi.GetResponse(Of ExVKList(Of comment))("photos.getComments", {{"owner_id", owner_id},
                                                                         {"photo_id", photo_id},
                                                                         {"extended", "1"}}, False)
+            If ret Is Nothing Then Return Nothing
             ' Profiles and groups are attached to the comments here because only the items are
             ' returned.
             ApiHelper.ProcessingComments(ret.items, ret.profiles, ret.groups)

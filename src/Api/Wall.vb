@@ -73,7 +73,8 @@ Class Wall
                     {"need_likes", "1"},
                     {"count", count.ToEmptyStringIfZero()}
                     }, False)
-        ApiHelper.ProcessingComments(data?.items, data.profiles, data.groups)
+        If data Is Nothing Then Return Nothing
+        ApiHelper.ProcessingComments(data.items, data.profiles, data.groups)
         Return data?.items
     End Function
 

@@ -6,6 +6,13 @@ Namespace ApiTypes
 ''' it overrides the stored id, name and photo_50.
 ''' </summary>
 Public Class SearchHints
+    ''' <summary>
+    ''' The kind SearhGlobalDT picks a template by; the value is that of type.
+    ''' </summary>
+    Public Enum HintType
+        Profile = FromTypes.profile
+    End Enum
+
     Public Property section As String
 
     Public Property profile As user

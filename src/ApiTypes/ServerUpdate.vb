@@ -36,7 +36,7 @@ Public Class ServerUpdate
         Select Case type
             Case LongPollEvent.ResetMessageFlags '	$mid,	$flags	Сброс флагов сообщения
                 message_id = _raw(1)
-                flags = _raw(2)
+                flags = CInt(_raw(2))
                 ' The peer is optional for this event, so it is read only when a fourth element is
                 ' present.
                 If _raw.Count > 3 Then
@@ -47,7 +47,7 @@ Public Class ServerUpdate
                 End If
             Case LongPollEvent.NewMessage, LongPollEvent.EditMessage '	$mid,	$flags,	$from_id,	$timestamp,	$subject,	$text,	$attachments
                 message_id = _raw(1)
-                flags = _raw(2)
+                flags = CInt(_raw(2))
                 peer_id = _raw(3)
                 user_id = ApiHelper.PeerIdToUserId(peer_id)
                 chat_id = ApiHelper.PeerIdToChatId(peer_id)
@@ -106,16 +106,23 @@ Public Class ServerUpdate
                 End If
 
 
-            Case LongPollEvent.Typing, LongPollEvent.RecordsAudio '@UserTyping:
-                '[61, $user_id, $chat_id]	$user_id (При добавлении флага 0 offset)	Пользователь $user_id печатает в диалоге
+            Case LongPollEvent.Typing, LongPollEvent.UserTypesTextInChat, LongPollEvent.RecordsAudio '@UserTyping:
+                '[61, $user_id, $flags]	$user_id (При добавлении флага 0 offset)	Пользователь $user_id печатает в диалоге
                 '[62, $user_id, $chat_id]	$user_id, $chat_id (При добавлении флага 0 offset)	Пользователь $user_id печатает в беседе $chat_id
                 user_id = _raw(1)
-                chat_id = _raw(2)
+                If type = LongPollEvent.UserTypesTextInChat Then chat_id = _raw(2)
             Case LongPollEvent.UnreadCountChanged
                 count = _raw(1)
             ' Any other event keeps only type.
             Case Else
         End Select
     End Sub
+End Class
+
+Public Class LongPollServerParser
+    ''' <summary>
+    ''' The largest message id seen so far (message.id raises it).
+    ''' </summary>
+    Public Shared MaxMsgId As Integer
 End Class
 End Namespace

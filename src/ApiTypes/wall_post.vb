@@ -76,8 +76,7 @@ Public Class wall_post
             Dim dt1 = New DateTime(1970, 1, 1, 0, 0, 0)
             dt1 = dt1.AddSeconds(CInt(_date1))
             dt1 = System.TimeZone.CurrentTimeZone.ToLocalTime(dt1)
-
-
+            Return dt1.ToString
         End Get
         Set(ByVal value As String)
             _date1 = value
@@ -248,6 +247,15 @@ Public Class wall_post
         Set(ByVal value As String)
 
         End Set
+    End Property
+    ''' <summary>
+    ''' The author as PostViewControl shows it: the name and photo that ApiHelper found for
+    ''' source_id, user or group.
+    ''' </summary>
+    Public ReadOnly Property user As user
+        Get
+            Return New user With {.id = source_id, .first_name = source_name, .photo_50 = source_photo}
+        End Get
     End Property
     Public Property from As SearchHints
         Get
@@ -448,6 +456,11 @@ Public Class answer
             _votes = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' The radio group of the answer (PollAttachmentControl).
+    ''' </summary>
+    Public Property owner_id As Integer
 
     Public Property rate As Double
         Get

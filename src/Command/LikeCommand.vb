@@ -22,14 +22,15 @@ Namespace Command
 
             ' The flag is flipped before the request, so its new value picks Add or Delete.
             parameter.likes.user_likes = Not parameter.likes.user_likes
+            Dim type As Api.Enums.LikeTypes = [Enum].Parse(GetType(Api.Enums.LikeTypes), parameter.type)
 
             If parameter.likes.user_likes Then
                 Dim likes = parameter.likes
                 ' The count shown is the one the service returns, not a local increment.
-                likes.count = Await MicroVK.likes.Add(parameter.type, parameter.post_id, parameter.source_id.ToString(), "")
+                likes.count = (Await Api.Likes.Add(type, parameter.source_id, parameter.post_id))?.likes
             Else
                 Dim likes = parameter.likes
-                likes.count = Await MicroVK.likes.Delete(parameter.type, parameter.post_id, parameter.source_id.ToString(), "")
+                likes.count = (Await Api.Likes.Delete(type, parameter.source_id, parameter.post_id))?.likes
             End If
 
             element.Visibility = Visibility.Collapsed

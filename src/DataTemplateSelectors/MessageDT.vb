@@ -25,7 +25,8 @@ Class MessageDT
             Case Api.Enums.ChatActions.chat_invite_user
                 Return TryCast(frwrkElmnt.FindResource("ChatInviteUserAction"), DataTemplate)
             Case Api.Enums.ChatActions.chat_invite_user_by_link
-                Return Nothing 'ничего не пишем в таком случае
+                ' An empty template; with Nothing the row would show the item's type name.
+                Return New DataTemplate 'ничего не пишем в таком случае
             Case Api.Enums.ChatActions.chat_title_update
                 Return TryCast(frwrkElmnt.FindResource("ChatTitleUpdateAction"), DataTemplate)
             Case Api.Enums.ChatActions.chat_photo_update

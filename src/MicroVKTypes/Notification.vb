@@ -3,6 +3,22 @@ Imports MicroVK.ApiTypes
 Namespace MicroVKTypes
 Public Class Notification
     ''' <summary>
+    ''' Notification codes, as in the Notification&lt;code&gt; settings: 3 message flags reset, 4 new
+    ''' message, 40 new message in a chat, 41 message sent, 8 and 9 friend online/offline, 61 and 62
+    ''' typing in a dialog/chat.
+    ''' </summary>
+    Public Enum NotificationType
+        messageDeleteFlags = 3
+        message = 4
+        messageFromChat = 40
+        Messagereadforchat = 41
+        FriendOnline = 8
+        FriendOffline = 9
+        onlineMobile = 61
+        offlineMobile = 62
+    End Enum
+
+    ''' <summary>
     ''' This is a public field, not a property, so it behaves differently from the members below.
     ''' </summary>
     Public Index As Integer

@@ -64,12 +64,10 @@ Namespace My
         End Property
 
         ''' <summary>
-        ''' The VB compiler uses MyGroupCollection to tie every Window type to the
-        ''' Create__Instance__ and Dispose__Instance__ methods. Renaming either method breaks that
-        ''' link.
+        ''' Each window's property is written out below; a MyGroupCollection attribute would have the
+        ''' compiler generate the same properties again (error BC36015).
         ''' </summary>
         <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1812")> _
-        <Global.Microsoft.VisualBasic.MyGroupCollection("System.Windows.Window", "Create__Instance__", "Dispose__Instance__", "My.MyWpfExtenstionModule.Windows")> _
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
         Friend NotInheritable Class MyWindows
 
@@ -144,39 +142,17 @@ Namespace My
             End Function
 
             <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-            Public Property ConfirmExitDialog() As Global.MicroVK.ConfirmExitDialog
+            Public Property DownloadControl() As Global.MicroVK.DownloadControl
                 Get
                     ' The result is written back to the field, so only the first read constructs
                     ' the window and later reads reuse it.
-                    Me.m_ConfirmExitDialog = MyWpfExtension.MyWindows.Create__Instance__(Of Global.MicroVK.ConfirmExitDialog)(Me.m_ConfirmExitDialog)
-                    Return Me.m_ConfirmExitDialog
-                End Get
-                Set(ByVal value As Global.MicroVK.ConfirmExitDialog)
-                    ' Assigning the current value, including Nothing when the field is already
-                    ' empty, does nothing. Any other non-Nothing value is rejected, so a window
-                    ' cannot be swapped in from outside.
-                    If value IsNot Me.m_ConfirmExitDialog Then
-                        If value IsNot Nothing Then
-                            Throw New ArgumentException("Property can only be set to Nothing")
-                        End If
-                        Me.Dispose__Instance__(Of Global.MicroVK.ConfirmExitDialog)(Me.m_ConfirmExitDialog)
-                    End If
-                End Set
-            End Property
-            ''' <summary>
-            ''' This field is public only so the property can pass it ByRef. Writing it directly
-            ''' bypasses the only-Nothing rule of the setter.
-            ''' </summary>
-            <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
-            Public m_ConfirmExitDialog As Global.MicroVK.ConfirmExitDialog
-
-            <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-            Public Property DownloadControl() As Global.MicroVK.DownloadControl
-                Get
                     Me.m_DownloadControl = MyWpfExtension.MyWindows.Create__Instance__(Of Global.MicroVK.DownloadControl)(Me.m_DownloadControl)
                     Return Me.m_DownloadControl
                 End Get
                 Set(ByVal value As Global.MicroVK.DownloadControl)
+                    ' Assigning the current value, including Nothing when the field is already
+                    ' empty, does nothing. Any other non-Nothing value is rejected, so a window
+                    ' cannot be swapped in from outside.
                     If value IsNot Me.m_DownloadControl Then
                         If value IsNot Nothing Then
                             Throw New ArgumentException("Property can only be set to Nothing")
@@ -185,26 +161,12 @@ Namespace My
                     End If
                 End Set
             End Property
+            ''' <summary>
+            ''' This field is public only so the property can pass it ByRef. Writing it directly
+            ''' bypasses the only-Nothing rule of the setter.
+            ''' </summary>
             <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
             Public m_DownloadControl As Global.MicroVK.DownloadControl
-
-            <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-            Public Property FloatDialogWindow() As Global.MicroVK.FloatDialogWindow
-                Get
-                    Me.m_FloatDialogWindow = MyWpfExtension.MyWindows.Create__Instance__(Of Global.MicroVK.FloatDialogWindow)(Me.m_FloatDialogWindow)
-                    Return Me.m_FloatDialogWindow
-                End Get
-                Set(ByVal value As Global.MicroVK.FloatDialogWindow)
-                    If value IsNot Me.m_FloatDialogWindow Then
-                        If value IsNot Nothing Then
-                            Throw New ArgumentException("Property can only be set to Nothing")
-                        End If
-                        Me.Dispose__Instance__(Of Global.MicroVK.FloatDialogWindow)(Me.m_FloatDialogWindow)
-                    End If
-                End Set
-            End Property
-            <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
-            Public m_FloatDialogWindow As Global.MicroVK.FloatDialogWindow
 
             <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
             Public Property GrowlNotifiactions() As Global.MicroVK.WPFGrowlNotification.GrowlNotifiactions
@@ -241,24 +203,6 @@ Namespace My
             End Property
             <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
             Public m_MainWindow As Global.MicroVK.MainWindow
-
-            <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-            Public Property VideoPlayer() As Global.MicroVK.VideoPlayer
-                Get
-                    Me.m_VideoPlayer = MyWpfExtension.MyWindows.Create__Instance__(Of Global.MicroVK.VideoPlayer)(Me.m_VideoPlayer)
-                    Return Me.m_VideoPlayer
-                End Get
-                Set(ByVal value As Global.MicroVK.VideoPlayer)
-                    If value IsNot Me.m_VideoPlayer Then
-                        If value IsNot Nothing Then
-                            Throw New ArgumentException("Property can only be set to Nothing")
-                        End If
-                        Me.Dispose__Instance__(Of Global.MicroVK.VideoPlayer)(Me.m_VideoPlayer)
-                    End If
-                End Set
-            End Property
-            <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
-            Public m_VideoPlayer As Global.MicroVK.VideoPlayer
 
             <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
             Public Property WindowPlayer() As Global.MicroVK.WindowPlayer

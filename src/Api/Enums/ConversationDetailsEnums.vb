@@ -12,6 +12,7 @@ Namespace Api.Enums
         video_comment
         topic_comment
         market_comment
+        photo
     End Enum
 
     Public Enum NameCases

@@ -71,10 +71,22 @@ Namespace Api.Enums
         DeletingAllMessagesInDialog
         ChatSettingChanged = 51
         UserTypesTextInDialog = 61
+        Typing = UserTypesTextInDialog
         UserTypesTextInChat = 62
+        RecordsAudio = 64
         UserСall = 70
         UnreadCountChanged = 80
         ChangedNotificationSettings = 114
     End Enum
 
+End Namespace
+
+Namespace Enums
+    ''' <summary>
+    ''' Themes by their My.Settings.Theme index (ThemeManager.SetTheme): the two light ones.
+    ''' </summary>
+    Public Enum skinTheme
+        я_люблю_си_шарп = 0
+        нереальная_мощща = 2
+    End Enum
 End Namespace

@@ -135,5 +135,24 @@ Public Class MessagesManager
         Api.Messages.DialogsDictionary.Clear()
         Await Api.Messages.GetDialogs("", "", False)
     End Sub
+
+    ''' <summary>
+    ''' Twenty messages of the dialog that fragment names ("user_id=N" or "chat_id=N"), newest first,
+    ''' through ApiHelper.ProcessingMessages. A start_message_id starts the page at that message,
+    ''' which is included. The authors join UserManager.
+    ''' </summary>
+    Public Shared Async Function GetHistory(fragment As String, Optional start_message_id As String = "") As Task(Of ApiTypes.vk_list)
+        Dim res = Await Api.MicroVkApi.GetResponse(Of ApiTypes.vk_list)("messages.getHistory", New String(,) {
+                    {"peer_id", ApiHelper.GetPeerId(fragment.GetIntParametr("user_id"), fragment.GetIntParametr("chat_id")).ToString},
+                    {"count", "20"},
+                    {"start_message_id", start_message_id},
+                    {"extended", "1"},
+                    {"fields", "photo_50"}
+                    }, False)
+        If res?.items Is Nothing Then Return Nothing
+        If res.profiles IsNot Nothing Then UserManager.AddRange(res.profiles)
+        Await ApiHelper.ProcessingMessages(res)
+        Return res
+    End Function
 End Class
 End Namespace

@@ -406,6 +406,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Public ReadOnly Property AttachmentsLabel() As String
+            Get
+                Return ResourceManager.GetString("AttachmentsLabel", resourceCulture)
+            End Get
+        End Property
+
         Public ReadOnly Property AttachmentError1() As String
             Get
                 Return ResourceManager.GetString("AttachmentError1", resourceCulture)
@@ -889,6 +895,12 @@ Namespace My.Resources
         Public ReadOnly Property delAudioStatus() As String
             Get
                 Return ResourceManager.GetString("delAudioStatus", resourceCulture)
+            End Get
+        End Property
+
+        Public ReadOnly Property Delay() As String
+            Get
+                Return ResourceManager.GetString("Delay", resourceCulture)
             End Get
         End Property
 

@@ -24,6 +24,7 @@ Partial Public Class ControlComments
         owner_id = e.Fragment.GetParametr("owner_id")
         post_id = e.Fragment.GetParametr("post_id")
 
+        CommentSendControl.Type = SendControl.SendControlType.WallComment
         CommentSendControl.CommentSettings1 = New SendControl.CommentSettings
         CommentSendControl.CommentSettings1.OwnerId = owner_id.ToInt
         CommentSendControl.CommentSettings1.PostId = post_id.ToInt
@@ -101,7 +102,7 @@ Partial Public Class ControlComments
                 commentBuffer = comments.ToObservableCollection
             Case NewsTypes.photo
                 ' No offset is passed, so each call requests the same photo comments.
-                Dim comments = Await Photos.GetComments(owner_id, post_id)
+                Dim comments = Await Api.Photos.GetComments(owner_id, post_id)
                 commentBuffer = comments.ToObservableCollection
         End Select
 

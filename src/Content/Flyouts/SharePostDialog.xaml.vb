@@ -31,7 +31,7 @@ Public NotInheritable Class SharePostDialog
             wret = Await Wall.Repost(repost_object, SendControl1.GetText(False), (TryCast(GroupSelectControl1.GroupsComboBox.SelectedItem, ApiTypes.group)?.id.ToString()))
         ElseIf SendAPrivateMessageRadioButton.IsChecked = True Then
             Dim Users As String = String.Join(",", FriendSelectControl1.FriendDictionary.Select(Function(pair) pair.Value.id.ToString()))
-            Dim mret As Integer = Await Messages.Send("", SendControl1.GetText(False), repost_object, "", Users, "")
+            Dim mret As Integer = Await Api.Messages.Send("", SendControl1.GetText(False), repost_object, "", Users, "")
         End If
         ' wret stays Nothing on the private-message path, so a Nothing result counts as false and
         ' only a successful wall repost updates the counters.
@@ -46,6 +46,7 @@ Public NotInheritable Class SharePostDialog
 
     Private Sub SharePostDialog_OnInitialized(sender As Object, e As EventArgs)
         ' SendControl serves only as the comment box, so Share is the sole submit action.
+        SendControl1.Type = SendControl.SendControlType.Repost
         SendControl1.SendButton1.Visibility = Visibility.Collapsed
         SendControl1.SendSettingButton.Visibility = Visibility.Collapsed
         SendControl1.AddAttachmentButton.Visibility = Visibility.Collapsed

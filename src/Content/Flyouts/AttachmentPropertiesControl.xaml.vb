@@ -12,8 +12,7 @@ Public NotInheritable Class AttachmentPropertiesControl
 
 #Region "Declarations"
     ''' <summary>
-    ''' Shared across all instances; set it before navigating here, since only OnNavigatedTo reads
-    ''' it.
+    ''' Shared across all instances; set it before navigating here, since only navigation reads it.
     ''' </summary>
     Public Shared attachment As ApiTypes.attachment
 #End Region
@@ -23,6 +22,8 @@ Public NotInheritable Class AttachmentPropertiesControl
     End Sub
 
     Public Sub OnFragmentNavigation(ByVal e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
+        ' A repeat visit (same page, new random fragment) arrives only here.
+        ViewContentControl.Content = attachment
     End Sub
 
     Public Sub OnNavigatedFrom(ByVal e As NavigationEventArgs) Implements IContent.OnNavigatedFrom

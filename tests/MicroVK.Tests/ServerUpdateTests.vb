@@ -1,0 +1,45 @@
+Imports MicroVK.Api.Enums
+Imports MicroVK.ApiTypes
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' One LongPoll update array read into a ServerUpdate, and a message filled from it.
+''' </summary>
+Public Class ServerUpdateTests
+    <Fact>
+    Public Sub NewMessageInAChatIsReadAndApplied()
+        Dim u As New ServerUpdate(JArray.Parse("[4, 123, 3, 2000000005, 1500000000, ""a&lt;br&gt;b"", {""attach1_type"":""photo"",""attach1"":""1_2"",""fwd_count"":""2""}, 99]"))
+
+        Assert.Equal(LongPollEvent.NewMessage, u.type)
+        Assert.Equal(5, u.chat_id)
+        Assert.Equal(0, u.user_id)
+        Assert.Equal("a" & vbNewLine & "b", u.text)
+        Assert.Equal("1_2", u.attachments.Single.attach)
+        Assert.Equal(2, u.fwd_count)
+        Assert.Equal(99, u.random_id)
+
+        Dim m As New message
+        m.ApplyServerUpdate(u)
+        Assert.Equal(123, m.id)
+        Assert.True(m.out)
+        Assert.False(m.read_state)
+    End Sub
+
+    <Fact>
+    Public Sub ReadTypingAndUnreadEvents()
+        Dim read As New ServerUpdate(JArray.Parse("[6, 42, 120]"))
+        Assert.Equal(42, read.user_id)
+        Assert.Equal(120, read.message_id)
+
+        ' In a dialog the third element is $flags, not a chat.
+        Dim typing As New ServerUpdate(JArray.Parse("[61, 42, 1]"))
+        Assert.Equal(42, typing.user_id)
+        Assert.Equal(0, typing.chat_id)
+        Dim chatTyping As New ServerUpdate(JArray.Parse("[62, 42, 7]"))
+        Assert.Equal(7, chatTyping.chat_id)
+
+        Assert.Equal(9, New ServerUpdate(JArray.Parse("[80, 9, 0]")).count)
+        Dim flags As New ServerUpdate(JArray.Parse("[3, 120, 1, 42]"))
+        Assert.Equal(Api.Messages.MessageFlags.Unread, flags.flags)
+    End Sub
+End Class

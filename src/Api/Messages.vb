@@ -52,7 +52,7 @@ Public Class Messages
 
     ''' <summary>
     ''' Loads a page of dialogs into DialogsList and DialogsDictionary; a dialog already loaded is
-    ''' replaced in place. Users not yet known are fetched first, so every dialog has its user.
+    ''' replaced in place. Users not yet known are fetched first, so each user dialog has its user.
     ''' </summary>
     Public Shared Async Function GetDialogs(offset As String, count As String, unread As Boolean) As Task(Of VKList(Of dialog))
         Dim res = Await MicroVkApi.GetResponse(Of VKList(Of dialog))("messages.getDialogs", New String(,) {

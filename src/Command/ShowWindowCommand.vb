@@ -1,5 +1,3 @@
-Imports System.Windows.Input
-
 Namespace Command
     ''' <summary>
     ''' Brings the main window up: shown, restored from minimized and activated.

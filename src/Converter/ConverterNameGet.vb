@@ -1,5 +1,3 @@
-Imports System.Windows.Data
-
 Namespace Converter
 ''' <summary>
 ''' User id (number or text) to the user's full name from UserManager; "" for an unknown user, never

@@ -1,5 +1,3 @@
-Imports System.Windows.Data
-
 Namespace Converter
 ''' <summary>
 ''' User id (number or text) to the ApiTypes.user that UserManager holds; Nothing for an unknown user.

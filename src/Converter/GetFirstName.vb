@@ -1,5 +1,3 @@
-Imports System.Windows.Data
-
 Namespace Converter
 ''' <summary>
 ''' User id to the user's first name as UserManager holds it; "" for a user it does not hold.

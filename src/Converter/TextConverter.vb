@@ -1,5 +1,4 @@
 Imports System.Text.RegularExpressions
-Imports System.Windows.Data
 Imports System.Windows.Markup
 
 ''' <summary>

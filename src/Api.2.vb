@@ -112,6 +112,8 @@ Retry:
                     If ModernDialog.ShowMessage("Нет прав для выполнения этого действия (" + Method + ")" + vbNewLine + "Получить новые права доступа?", "MicroVK - VKAPI", MessageBoxButton.YesNo) = MessageBoxResult.Yes Then
                         My.Settings.AccessToken = ""
                         My.Settings.Save()
+                        ' The new process must not find this one as the running instance.
+                        My.Application.RemoveInstanceMonitor()
                         Forms.Application.Restart()
                         My.Application.Shutdown()
                     End If

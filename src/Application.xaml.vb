@@ -74,6 +74,13 @@ Class Application
     End Sub
 
     ''' <summary>
+    ''' The settings pages write My.Settings as they change; they are kept when the program ends.
+    ''' </summary>
+    Private Sub Application_Exit(sender As Object, e As ExitEventArgs) Handles Me.Exit
+        My.Settings.Save()
+    End Sub
+
+    ''' <summary>
     ''' Lets a new process (DeploymentManager.RestartApp) start as the first instance.
     ''' </summary>
     Public Sub RemoveInstanceMonitor()

@@ -40,8 +40,10 @@ Partial Public Class ControlDialog
         Dim chat As Integer = Me.chat_id.ToInt
 
         ' History is fetched only while MessagesManager holds no dialog for this key. Later loads
-        ' reuse the collection. Chat entries are keyed "c" + ID, so they stay apart from user IDs.
-        If Not MessagesManager.Contains(user_id, chat) Then
+        ' reuse the collection. Chat entries are keyed "c" + ID, so they stay apart from user IDs;
+        ' a community's dialog is keyed by its negative id.
+        Dim key As String = MessagesManager.GetKey(user_id, chat)
+        If Not MessagesManager.ContainsKey(key) Then
             Dim vvd As vk_list = Await MessagesManager.GetHistory(Me.Fragment)
             If vvd Is Nothing Then Return
             ' Inserting at index 0 reverses the received order, so the newest message is last.
@@ -51,10 +53,10 @@ Partial Public Class ControlDialog
             Next
             vvd.items = items
             ' A second load of the same tab may have finished during the await.
-            If Not MessagesManager.Contains(user_id, chat) Then MessagesManager.AddDialog(vvd, user_id, chat)
+            If Not MessagesManager.ContainsKey(key) Then MessagesManager.AddDialog(vvd, user_id, chat)
         End If
         If _dialog IsNot Nothing Then RemoveHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
-        _dialog = MessagesManager.GetDialog(user_id, chat)
+        _dialog = MessagesManager.GetDialogForKey(key)
         AddHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
         _dialog.ListBoxDialog = ListBox1
         ListBox1.ItemsSource = _dialog.items

@@ -44,16 +44,16 @@ Public NotInheritable Class EditFriendList
     Private Async Sub FriendsListSave_OnClick(sender As Object, e As RoutedEventArgs)
         ' ToDictionary throws if FriendsList1 holds the same id twice.
         Dim friendDict = FriendSelectControl1.FriendsList1.ToDictionary(Function(user) user.id)
-        ' Ids ticked now (FriendDictionary) but missing from the loaded members (FriendsList1) go
-        ' to the add list, and the remove list takes the reverse. Example: FriendsList1 {1, 2} and
-        ' FriendDictionary {2, 3} give add [3] and remove [1].
-        Dim addInt = (From pair In FriendSelectControl1.FriendDictionary _
+        ' Ids in FriendDictionary but missing from FriendsList1 go to the remove list, and the add
+        ' list below takes the reverse. Example: FriendDictionary {1, 2} and FriendsList1 {2, 3}
+        ' give remove [1] and add [3].
+        Dim removeInt = (From pair In FriendSelectControl1.FriendDictionary _
             Where Not (friendDict.ContainsKey(pair.Key)) _
             Select pair.Key).ToList()
-        Dim removeInt = (From pair In friendDict _
+        Dim addInt = (From pair In friendDict _
             Where Not (FriendSelectControl1.FriendDictionary.ContainsKey(pair.Key)) _
             Select pair.Key).ToList()
-        Await Api.Friends.EditList(ListNameTextBox.Text, _listId, addInt, removeInt)
+        Await Api.Friends.EditList(ListNameTextBox.Text, _listId, removeInt, addInt)
         ' Runs only after EditList completes, so a failed request leaves the panel open.
         OtherApi.MyWindow1.Flyout1.IsOpen = False
     End Sub

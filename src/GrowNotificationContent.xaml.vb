@@ -19,7 +19,7 @@ Public Class GrowNotificationContent
     ''' </summary>
     Private Sub ContentControl1_MouseRightButtonDown(sender As Object, e As Input.MouseButtonEventArgs)
         For Each noti In NotificationsManager.VisibleNotifications
-            If noti.Content.Equals(e.Source) Then
+            If noti.Content.Equals(ContentControl1.Content) Then
                 NotificationsManager.RemoveNotification(noti)
                 Return
             End If

@@ -60,7 +60,9 @@ Partial Public Class MainWindow
     Public Async Sub OpenMainContent()
         Dim first = MenuPanel.Children.OfType(Of Button).FirstOrDefault()
         If first IsNot Nothing Then ContentSource = New Uri(CStr(first.Tag), UriKind.RelativeOrAbsolute)
-        OtherApi.MyUser = (Await Api.Users.Get(""))?.FirstOrDefault()
+        OtherApi.MyUser = (Await Api.Users.Get("", "photo_50,sex"))?.FirstOrDefault()
+        ' The previews of NotificationPage name the signed-in user through UserManager.
+        UserManager.Add(OtherApi.MyUser)
     End Sub
 #End Region
 

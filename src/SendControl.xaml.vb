@@ -120,7 +120,7 @@ Partial Public Class SendControl
                 isSent = mid > 0
                 If isSent Then
                     ' The sent message joins the open dialog, so the view shows it at the bottom.
-                    MessagesManager.GetDialog(user_id, chat_id)?.items?.Add(New ApiTypes.message With {
+                    MessagesManager.GetDialogForKey(MessagesManager.GetKey(user_id, chat_id))?.items?.Add(New ApiTypes.message With {
                         .id = mid, .body = t, .out = True, .chat_id = chat_id,
                         .user_id = If(chat_id > 0, If(OtherApi.MyUser?.id, 0), user_id),
                         .date = DateTimeOffset.Now.ToUnixTimeSeconds.ToString})

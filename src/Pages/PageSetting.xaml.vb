@@ -41,6 +41,8 @@ Public NotInheritable Class PageSetting
         My.Settings.ProxyLogin = ProxyLoginTextBox.Text
         My.Settings.ProxyPassword = ProxyPasswordBox.Password
         My.Settings.Save()
+        ' InitProxy leaves the proxy as it is for mode 0: "no proxy" brings the system's back here.
+        If My.Settings.ProxyMode = 0 Then Net.WebRequest.DefaultWebProxy = Net.WebRequest.GetSystemWebProxy()
         NetworkManager.InitProxy()
     End Sub
 

@@ -22,9 +22,6 @@ Public NotInheritable Class PostViewControl
     Private Sub LikeButton_OnClick(sender As Object, e As RoutedEventArgs)
         Dim obj As wall_post = TryCast(DataContext, wall_post)
         If obj IsNot Nothing Then
-            ' Only news items carry a type: a wall post (a message's attachment, a reposted copy) has
-            ' none and is liked, shared and commented as a post.
-            If obj.type = Api.Enums.NewsTypes.none Then obj.type = Api.Enums.NewsTypes.post
             Api.Likes.LikeToggle(obj.likes, obj.type.CastToEnum(Of Api.Enums.LikeTypes), obj.source_id, obj.id)
         End If
     End Sub
@@ -32,7 +29,6 @@ Public NotInheritable Class PostViewControl
     Private Sub ShareButton_OnClick(sender As Object, e As RoutedEventArgs)
         Dim post As wall_post = TryCast(DataContext, wall_post)
         If post IsNot Nothing Then
-            If post.type = Api.Enums.NewsTypes.none Then post.type = Api.Enums.NewsTypes.post
             ' A "post" type is sent as "wall"; other types go unchanged. For example, source_id 5
             ' and id 12 give "wall5_12".
             SharePostDialog.repost_object = $"{(If(post.type.ToString = "post", "wall", post.type.ToString))}{post.source_id}_{post.id}"
@@ -44,7 +40,6 @@ Public NotInheritable Class PostViewControl
     Private Sub CommentButton_OnClick(sender As Object, e As RoutedEventArgs)
         Dim post As wall_post = TryCast(DataContext, wall_post)
         If post IsNot Nothing Then
-            If post.type = Api.Enums.NewsTypes.none Then post.type = Api.Enums.NewsTypes.post
             NavigationManager.OpenComments(post)
         End If
     End Sub

@@ -44,6 +44,9 @@ Public Class wall_post
 
     Public Property type As NewsTypes
         Get
+            ' Only news items carry a type: a wall post (a message's attachment, a reposted copy) has
+            ' none and is liked, shared and commented as a post.
+            If _type = NewsTypes.none Then Return NewsTypes.post
             Return _type
         End Get
         Set(ByVal value As NewsTypes)

@@ -24,6 +24,8 @@ Partial Module OtherApi
 #Region "Главные переменные"
 
     Dim WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    ' The sign-in address, for the dialog here and for PageLogin2.
+    Public Const AuthorizeUrl As String = "https://oauth.vk.com/authorize?client_id=YOUR_APP_ID&scope=2080255&display=mobile&revoke=1&redirect_uri=https://oauth.vk.com/blank.html&v=5.14&response_type=token"
 #End Region
     ''' <summary>
     ''' Выполняет вызов метода из API и обрабатывает "capcha needed" и другие ошибки
@@ -90,7 +92,7 @@ Retry:
                         ' A new browser is made for each sign-in because the previous one is
                         ' disposed after its dialog closes.
                         Dim WebBrowser1 As New System.Windows.Forms.WebBrowser
-                        WebBrowser1.Url = New Uri("https://oauth.vk.com/authorize?client_id=YOUR_APP_ID&scope=2080255&display=mobile&revoke=1&redirect_uri=https://oauth.vk.com/blank.html&v=5.14&response_type=token")
+                        WebBrowser1.Url = New Uri(AuthorizeUrl)
 
                         ' The browser is kept in the module field so the completion handler works
                         ' with the page it loaded.

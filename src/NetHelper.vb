@@ -1,5 +1,3 @@
-Imports System.Threading
-
 Public Class NetHelper
 
     Public Shared Function UrlEncode(s As String) As String
@@ -8,10 +6,6 @@ Public Class NetHelper
 
     Public Shared Function RunTask(action As Action) As Task
         Return Task.Run(action)
-    End Function
-
-    Public Shared Function Delay(ms As Integer, token As CancellationToken) As Task
-        Return Task.Delay(ms, token)
     End Function
 
 End Class

@@ -10,7 +10,7 @@ Public NotInheritable Class PageLogin2
         WebBrowserHost.Child = WebBrowser1
         ' After error 17 the validation address saved in redirect_uri opens instead; it also ends on
         ' blank.html with the token.
-        WebBrowser1.Url = New Uri(If(My.Settings.redirect_uri.IsNullOrEmpty, "https://oauth.vk.com/authorize?client_id=YOUR_APP_ID&scope=2080255&display=mobile&revoke=1&redirect_uri=https://oauth.vk.com/blank.html&v=5.14&response_type=token", My.Settings.redirect_uri))
+        WebBrowser1.Url = New Uri(If(My.Settings.redirect_uri.IsNullOrEmpty, OtherApi.AuthorizeUrl, My.Settings.redirect_uri))
     End Sub
 
     Private Sub WebBrowser1_DocumentCompleted(sender As Object, e As Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted

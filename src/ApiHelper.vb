@@ -31,8 +31,8 @@ Public Class ApiHelper
     End Sub
 
     Public Shared Sub ProcessingAttacments(attachments As ApiTypes.SetDockAttachments)
-        Dim preview As String = ""
         For Each attachment In attachments.attachments
+            Dim preview As String = ""
 
 
             ' This must run first because the size checks below read Width. Videos are always set

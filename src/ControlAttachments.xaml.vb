@@ -27,8 +27,9 @@ Public Class ControlAttachments
 
     Private Sub ControlAttachments_OnContextMenuOpening(sender As Object, e As ContextMenuEventArgs)
         Dim element As Object = TryCast(e.OriginalSource, FrameworkElement)?.DataContext
-        ' The menu opens only over an attachment, which "Properties" then shows.
-        If TypeOf element Is ApiTypes.attachment Then
+        ' The menu opens only over an attachment that has a properties template, which
+        ' "Properties" then shows.
+        If TypeOf element Is ApiTypes.attachment AndAlso New DataTemplateSelectors.AttachmentPropertiesSelector().SelectTemplate(element, Me) IsNot Nothing Then
             AttachmentPropertiesControl.attachment = element
         Else
             e.Handled = True

@@ -171,6 +171,9 @@ Public NotInheritable Class FileUploadControl
                 Exit For
             End If
 
+            ' Another call may have started an upload while this one awaited the server above.
+            If _webClient1.IsBusy Then Return
+
             Dim uploadUrl As String = If(fileInfo.IsDoc, _uploadDocUrl, _uploadPhotoUrl)
 
             ' Progress and completion events apply to this entry.

@@ -16,6 +16,8 @@ Public NotInheritable Class PollAttachmentControl
         If _poll Is Nothing Then Return
         For Each answer As ApiTypes.answer In _poll.answers
             answer.IsSelected = (answer.id = _poll.answer_id)
+            ' The poll's id names the radio group, so each poll has its own.
+            answer.owner_id = _poll.id
         Next
     End Sub
 

@@ -135,9 +135,10 @@ Partial Public Class SendControl
         SendButton1.IsEnabled = True
         If Not isSent Then Return
 
-        ' Clears the text and the attachments once the message is sent.
+        ' Clears the text once the message is sent, and the attachments when they went with it
+        ' (delayed ones are kept for a later message).
         TextBox1.Document.Blocks.Clear()
-        FileUploadControl1.Clear()
+        If attachments.Length > 0 Then FileUploadControl1.Clear()
         ForwardMessages = ""
         RaiseEvent OnSend()
     End Sub
@@ -149,8 +150,11 @@ Partial Public Class SendControl
         Dim dialog As New Microsoft.Win32.OpenFileDialog With {.Multiselect = True, .Filter = My.Resources.all_files & "|*.*"}
         If dialog.ShowDialog <> True Then Return
         Dim isPhoto = Function(name As String) {".jpeg", ".jpg", ".jpe", ".png", ".gif", ".bmp"}.Contains(IO.Path.GetExtension(name).ToLower)
-        FileUploadControl1.AddFiles(dialog.FileNames.Where(isPhoto).ToArray)
-        FileUploadControl1.AddFiles(dialog.FileNames.Where(Function(name) Not isPhoto(name)).ToArray, True)
+        Dim photos = dialog.FileNames.Where(isPhoto).ToArray
+        Dim docs = dialog.FileNames.Where(Function(name) Not isPhoto(name)).ToArray
+        ' Each AddFiles starts an upload, so a group without files is not added.
+        If photos.Length > 0 Then FileUploadControl1.AddFiles(photos)
+        If docs.Length > 0 Then FileUploadControl1.AddFiles(docs, True)
     End Sub
 
     Private Sub SendSettingButton_OnClick(sender As Object, e As RoutedEventArgs)

@@ -56,16 +56,20 @@ Public Class ApiHelperTests
             "{""type"":""doc"",""doc"":{""id"":2,""type"":3,""photo_130"":""gif130""}}," &
             "{""type"":""doc"",""doc"":{""id"":3,""type"":1,""title"":""a.pdf""}}," &
             "{""type"":""audio"",""audio"":{""id"":4,""artist"":""A"",""title"":""T""}}," &
-            "{""type"":""video"",""video"":{""id"":5,""photo_320"":""v320""}}]}"
+            "{""type"":""video"",""video"":{""id"":5,""photo_320"":""v320""}}," &
+            "{""type"":""sticker"",""sticker"":{""id"":6,""photo_128"":""s128""}}," &
+            "{""type"":""gift"",""gift"":{""id"":7,""thumb_256"":""g256""}}]}"
         Dim c = MyJsonConvert.DeserializeObjectAsync(Of comment)(json).Result
 
-        Assert.Equal(New AttachmentsTypes() {AttachmentsTypes.photo, AttachmentsTypes.doc, AttachmentsTypes.video}, c.TopAttachment.Select(Function(a) a.type).ToArray)
+        Assert.Equal(New AttachmentsTypes() {AttachmentsTypes.photo, AttachmentsTypes.doc, AttachmentsTypes.video, AttachmentsTypes.sticker, AttachmentsTypes.gift}, c.TopAttachment.Select(Function(a) a.type).ToArray)
         Assert.Equal({3, 4}, c.BottomAttachment.Select(Function(a) If(a.doc?.id, a.audio.id)))
         ' Beside other top attachments a photo is shown 100 high, so the 130 size does.
         Assert.Equal("p130", c.TopAttachment(0).optimized_preview)
         Assert.Equal("gif130", c.TopAttachment(1).optimized_preview)
         ' A video without photo_640 falls back to photo_320.
         Assert.Equal("v320", c.TopAttachment(2).optimized_preview)
+        ' A sticker or a gift takes no picture of the attachment before it: the template shows its own.
+        Assert.Equal({"", ""}, c.TopAttachment.Skip(3).Select(Function(a) a.optimized_preview))
         ' Alone on top, the same photo is shown up to 600 high.
         c.attachments = c.attachments.Take(1).ToList
         Assert.Equal("p604", c.TopAttachment(0).optimized_preview)

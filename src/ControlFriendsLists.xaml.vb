@@ -13,6 +13,11 @@ Public NotInheritable Class ControlFriendsLists
 	''' </summary>
 	Private _id As Integer = -1
 
+	''' <summary>
+	''' Set when a list is opened for editing: the next click loads the lists and the members again.
+	''' </summary>
+	Private _edited As Boolean
+
 	Public Sub OnFragmentNavigation(e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
 
 	End Sub
@@ -39,7 +44,7 @@ Public NotInheritable Class ControlFriendsLists
 
 	''' <summary>
 	''' Clicking the list that is already selected fires this too. UpdateViewListBox skips the
-	''' reload in that case.
+	''' reload in that case, unless a list was opened for editing since.
 	''' </summary>
 	Private Sub FriendsListBox1_OnPreviewMouseUp(sender As Object, e As MouseButtonEventArgs)
 		Me.UpdateViewListBox()
@@ -55,6 +60,7 @@ Public NotInheritable Class ControlFriendsLists
 	Private Sub EditMenuItem_OnClick(sender As Object, e As RoutedEventArgs)
 		Dim listItem As FriendListItem = TryCast(FriendsListBox1.SelectedItem, FriendListItem)
 		If listItem Is Nothing Then Return
+		Me._edited = True
 		OtherApi.MyWindow1.ShowFlyout(MahApps.Metro.Controls.Position.Right, "EditFriendList.xaml#id=" & listItem.id & "&name=" & listItem.name.UrlEncode, listItem.name, False, 0, True)
 	End Sub
 
@@ -72,13 +78,20 @@ Public NotInheritable Class ControlFriendsLists
 		Dim listItem As FriendListItem = TryCast(FriendsListBox1.SelectedItem, FriendListItem)
 
 		' Reselecting the list already shown does nothing, so its members are not fetched
-		' again.
-		If listItem.id = Me._id Then
+		' again, unless a list was opened for editing since.
+		If listItem.id = Me._id AndAlso Not Me._edited Then
 			Return
 		End If
 		' The id is stored before the await. A repeat click during loading then returns early
 		' instead of starting a second request.
 		Me._id = listItem.id
+		If Me._edited Then
+			Me._edited = False
+			' The lists are fetched again for the names as saved; the selection stays.
+			Dim index = Me.FriendsListBox1.SelectedIndex
+			Me.FriendsListBox1.ItemsSource = If((Await Friends.GetLists())?.items, Me.FriendsListBox1.ItemsSource)
+			Me.FriendsListBox1.SelectedIndex = index
+		End If
 		' Clears the profile on the right, since that friend may not belong to the newly
 		' chosen list.
 		ModernFrame1.Source = Nothing

@@ -29,7 +29,7 @@ Public NotInheritable Class EditFriendList
         FriendSelectControl1.Mode = FriendSelectControl.FriendSelectMode.Friends
         ' Kept so the save handler edits the same list.
         _listId = e.Fragment.GetIntParametr("id")
-        Dim res = Await Api.Friends.Get("", "", "", Nothing, "", _listId, "hints")
+        Dim res = Await Api.Friends.Get("", "", "", New Api.Enums.fields() {Api.Enums.fields.photo_50}, "", _listId, "hints")
 
         Dim users = res?.items
 

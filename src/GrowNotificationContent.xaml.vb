@@ -215,7 +215,7 @@ Public Class GrowNotificationContent
         Dim Notification = TryCast(sender, ContextMenu).Tag
 
         Dim wewe = TryCast(Notification, WPFGrowlNotification.GrowlNotification)
-        Dim index = wewe.UserId.ToString
+        Dim index = wewe.SettingsKey
         Dim wewe1 = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = index).FirstOrDefaultAsync
         If wewe1 IsNot Nothing Then
             TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = (wewe1.Favorite AndAlso Array.IndexOf(wewe1.ActiveNotifications, wewe.Type) >= 0)
@@ -229,12 +229,12 @@ Public Class GrowNotificationContent
 
     ''' <summary>
     ''' IsCheckable toggles IsChecked before Click, so IsChecked holds the new state. Rows are keyed
-    ''' by UserId as a string.
+    ''' by SettingsKey, as ShowNotify reads them; the name stored is the sender's.
     ''' </summary>
     Private Shared Async Sub UpdateList(sender As Object, isFavorite As Boolean)
         Dim tsf = TryCast(sender, MenuItem)
         Dim Notification = TryCast(TryCast(tsf.Parent, ContextMenu).Tag, WPFGrowlNotification.GrowlNotification)
-        Dim index = Notification.UserId.ToString
+        Dim index = Notification.SettingsKey
 
         Dim findNotice = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = index).FirstOrDefaultAsync
         ' If no row existed, the record is inserted instead of updated.
@@ -289,7 +289,7 @@ Public Class GrowNotificationContent
                 findNotice.Ignore = False
             End If
         End If
-        Dim user = TryCast(New MicroVK.Converter.ConverterUserGet().Convert(index, GetType(String), Nothing, Nothing), MicroVK.ApiTypes.user)
+        Dim user = TryCast(New MicroVK.Converter.ConverterUserGet().Convert(Notification.UserId, GetType(String), Nothing, Nothing), MicroVK.ApiTypes.user)
         ' When the user cannot be resolved, nothing is saved, and the menu's check state no longer
         ' matches the database.
         If user IsNot Nothing Then

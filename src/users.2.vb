@@ -9,7 +9,7 @@ Partial Module users
     Async Function usersGet(user_id As String) As Task(Of user_info)
         ' Only the first element of the reply array is read, so one profile comes back even if
         ' several ids are given.
-        Dim js = (Await OtherApi.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
+        Dim js = (Await OtherApi.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interests,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
 
         Dim settings As New JsonSerializerSettings
         settings.Error = AddressOf HandleFirstNameMissing

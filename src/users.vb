@@ -5,7 +5,7 @@ Imports FirstFloor.ModernUI
 Partial Module users
     <Extension()>
     Async Function getById(user_id As String) As Task(Of ApiTypes.user_info)
-        Dim req = Await OtherApi.VkPost("users.get", "user_ids=" + user_id + "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interest,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters")
+        Dim req = Await OtherApi.VkPost("users.get", "user_ids=" + user_id + "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interests,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters")
 
         ' users.get returns an array and only the first entry is read, so user_id should name
         ' one user.

@@ -131,7 +131,7 @@ Friend Class Friends
                                           delete_user_ids As List(Of Integer)) As Task(Of Integer)
         Dim res = Await MicroVkApi.GetResponse(Of Integer)("friends.editList",
                                                            New String(,) {
-                                                               {"name", name},
+                                                               {"name", name.UrlEncode},
                                                                {"list_id", list_id.ToString()},
                                                                {"add_user_ids", add_user_ids.Join(",")},
                                                                {"delete_user_ids", delete_user_ids.Join(",")}

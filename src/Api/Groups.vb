@@ -47,7 +47,7 @@ Friend Class Groups
     ''' <summary>
     ''' Возвращает информацию о сообществе. 
     ''' </summary>
-    ''' <param name="group_id">ID сообщества или его screen_name (по умолчанию — screen_name текущего пользователя).</param>
+    ''' <param name="group_id">ID сообщества или его screen_name; несколько — через запятую (по умолчанию — screen_name текущего пользователя).</param>
     ''' <returns>Массив, содержащий объекты.</returns>
     Public Shared Async Function GetById(Optional group_id As String = "", Optional extended As Boolean = False, Optional fields As Enums.fields() = Nothing) As Task(Of group())
 
@@ -55,7 +55,7 @@ Friend Class Groups
         ' to accept a null array.
         Return Await MicroVkApi.GetResponse(Of group())(
         "groups.getById",
-        {{"group_id", group_id},
+        {{"group_ids", group_id},
          {"extended", If(extended, "1", "")},
          {"fields", fields.ToVKEnums}}, False)
 

@@ -52,7 +52,8 @@ Public Class Messages
 
     ''' <summary>
     ''' Loads a page of dialogs into DialogsList and DialogsDictionary; a dialog already loaded is
-    ''' replaced in place. Users not yet known are fetched first, so each user dialog has its user.
+    ''' replaced in place. Users and communities not yet known are fetched first, so each user dialog
+    ''' has its user and each community dialog its group.
     ''' </summary>
     Public Shared Async Function GetDialogs(offset As String, count As String, unread As Boolean) As Task(Of VKList(Of dialog))
         Dim res = Await MicroVkApi.GetResponse(Of VKList(Of dialog))("messages.getDialogs", New String(,) {
@@ -65,9 +66,13 @@ Public Class Messages
         Dim unknown = res.items.Where(Function(d) d.message IsNot Nothing AndAlso d.message.user_id > 0 AndAlso Not UserManager.Contains(d.message.user_id)).
                                 Select(Function(d) d.message.user_id).Distinct.ToList
         If unknown.Any Then UserManager.AddRange(Await Users.Get(String.Join(",", unknown), "photo_50,online,verified"))
+        Dim communities = res.items.Where(Function(d) d.message IsNot Nothing AndAlso d.message.user_id < 0 AndAlso Not UserManager.ContainsGroup(d.message.user_id)).
+                                    Select(Function(d) -d.message.user_id).Distinct.ToList
+        If communities.Any Then UserManager.AddRange(Await Groups.GetById(String.Join(",", communities)))
 
         For Each d In res.items.Where(Function(i) i.message IsNot Nothing)
             If d.message.chat_id = 0 AndAlso d.message.user_id > 0 Then d.user = UserManager.GetUser(d.message.user_id)
+            If d.message.user_id < 0 Then d.group = UserManager.GetGroup(d.message.user_id)
             Dim key = Managers.MessagesManager.MessagesManager.GetKey(d.message.user_id, d.message.chat_id)
             Dim old = DialogsDictionary.GetSafeValue(key)
             If old IsNot Nothing Then

@@ -358,10 +358,11 @@ Public Class dialog
     Private _message As message
 
     ''' <summary>
-    ''' Unlike unread, message and user, changes to chat and verified raise no notification, so
-    ''' bound views do not refresh on their own.
+    ''' Unlike unread, message and user, changes to chat, group and verified raise no notification,
+    ''' so bound views do not refresh on their own.
     ''' </summary>
     Public Property chat As chat
+    Public Property group As group
 
     Public Property user As user
         Get

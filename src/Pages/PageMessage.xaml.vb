@@ -63,7 +63,7 @@ Public NotInheritable Class PageMessage
     Private Function NewTab(user_id As Integer, chat_id As Integer, fragment As String) As MyTabItem
         Dim tab As New MyTabItem With {.Description = fragment, .Content = New ControlDialog With {.Fragment = fragment}}
         Dim d = Api.Messages.DialogsDictionary.GetSafeValue(MessagesManager.GetKey(user_id, chat_id))
-        Dim title As String = If(chat_id > 0, d?.message?.title, UserManager.GetUser(user_id)?.full_name)
+        Dim title As String = If(chat_id > 0, d?.message?.title, If(user_id < 0, UserManager.GetGroup(user_id)?.name, UserManager.GetUser(user_id)?.full_name))
         If title.IsNullOrEmpty Then title = If(chat_id > 0, chat_id, user_id).ToString
 
         Dim closeButton As New Button With {.Content = "×", .Padding = New Thickness(4, 0, 4, 0), .Margin = New Thickness(6, 0, 0, 0), .ToolTip = My.Resources.Close}

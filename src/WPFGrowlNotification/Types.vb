@@ -152,6 +152,17 @@ Public Class GrowlNotification
             Return (TryCast(TryCast(Content, FrameworkElement)?.DataContext, Notification)?.user_id).Value
         End Get
     End Property
+
+    ''' <summary>
+    ''' The NoticeSettings row that ShowNotify reads for this notification: "c" and the chat id for
+    ''' a chat, the user id otherwise.
+    ''' </summary>
+    Public ReadOnly Property SettingsKey() As String
+        Get
+            Dim n = TryCast(TryCast(Content, FrameworkElement)?.DataContext, Notification)
+            Return If(n.chat_id <> 0, $"c{n.chat_id}", n.user_id.ToString())
+        End Get
+    End Property
 End Class
 Public Class Notifications
     Inherits ObjectModel.ObservableCollection(Of GrowlNotification)

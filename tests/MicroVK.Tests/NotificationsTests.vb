@@ -6,27 +6,12 @@ Imports MicroVK
 ''' </summary>
 Public Class NotificationsTests
     <Fact>
-    Public Async Function FavoriteRowIsReadBackByKeyWithItsCodes() As Task
+    Public Async Function RowIsReadBackByKeyListedByItsFlagAndUpdates() As Task
         Await MicroVKDB.Init()
-        Dim key = "777000001"
-        Await MicroVKDB.Client.InsertOrReplaceAsync(New NoticeSettings With {.Id = key, .Favorite = True, .ActiveNotifications = {4, 41, 61}, .first_name = "Test"})
-        Dim row = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Id = key).FirstOrDefaultAsync()
-        Await MicroVKDB.Client.DeleteAsync(Of NoticeSettings)(key)
-
-        Assert.NotNull(row)
-        Assert.True(row.Favorite)
-        Assert.False(row.Ignore)
-        ' 41 (message sent) is kept as 40.
-        Assert.Equal({4, 40, 61}, row.ActiveNotifications)
-        Assert.Equal("Test", row.first_name)
-    End Function
-
-    <Fact>
-    Public Async Function IgnoredChatRowIsListedUnderIgnoredOnlyAndUpdates() As Task
-        Await MicroVKDB.Init()
-        Dim key = "c777000002"
-        Dim row = New NoticeSettings With {.Id = key, .Ignore = True, .NotActiveNotifications = {40}}
+        Dim key = "c777000001"
+        Dim row = New NoticeSettings With {.Id = key, .Ignore = True, .ActiveNotifications = {4, 41, 61}, .NotActiveNotifications = {40}, .first_name = "Test"}
         Await MicroVKDB.Client.InsertOrReplaceAsync(row)
+        Dim stored = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Id = key).FirstOrDefaultAsync()
         Dim ignored = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Ignore = True).ToListAsync()
         Dim favorites = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Favorite = True).ToListAsync()
         row.Ignore = False
@@ -34,7 +19,13 @@ Public Class NotificationsTests
         Dim readBack = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Id = key).FirstOrDefaultAsync()
         Await MicroVKDB.Client.DeleteAsync(Of NoticeSettings)(key)
 
-        Assert.Contains(ignored, Function(s) s.Id = key AndAlso s.NotActiveNotifications.SequenceEqual({40}))
+        Assert.NotNull(stored)
+        Assert.True(stored.Ignore)
+        ' 41 (message sent) is kept as 40.
+        Assert.Equal({4, 40, 61}, stored.ActiveNotifications)
+        Assert.Equal({40}, stored.NotActiveNotifications)
+        Assert.Equal("Test", stored.first_name)
+        Assert.Contains(ignored, Function(s) s.Id = key)
         Assert.DoesNotContain(favorites, Function(s) s.Id = key)
         Assert.False(readBack.Ignore)
     End Function

@@ -151,6 +151,7 @@ Public Class MessagesManager
                     }, False)
         If res?.items Is Nothing Then Return Nothing
         If res.profiles IsNot Nothing Then UserManager.AddRange(res.profiles)
+        If res.groups IsNot Nothing Then UserManager.AddRange(res.groups)
         Await ApiHelper.ProcessingMessages(res)
         Return res
     End Function

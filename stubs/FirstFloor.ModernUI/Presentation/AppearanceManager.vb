@@ -2,8 +2,6 @@
 Namespace FirstFloor.ModernUI.Presentation
     ''' <summary>Swaps the application's theme resource dictionary.</summary>
     Public NotInheritable Class AppearanceManager
-        Inherits NotifyPropertyChanged
-
         Public Shared ReadOnly Property Current As New AppearanceManager()
 
         ''' <summary>The dictionary this manager merged last; the next theme replaces it.</summary>
@@ -17,18 +15,13 @@ Namespace FirstFloor.ModernUI.Presentation
         ''' application) into Application.Current.Resources.MergedDictionaries, in place of the
         ''' theme set before. Dictionaries merged by other means stay.
         ''' </summary>
-        Public Property ThemeSource As Uri
-            Get
-                Return If(themeDictionary Is Nothing, Nothing, themeDictionary.Source)
-            End Get
+        Public WriteOnly Property ThemeSource As Uri
             Set(value As Uri)
-                If value Is Nothing Then Throw New ArgumentNullException(NameOf(value))
                 Dim dictionaries = Application.Current.Resources.MergedDictionaries
                 Dim newDictionary As New ResourceDictionary With {.Source = value}
                 dictionaries.Add(newDictionary)
                 If themeDictionary IsNot Nothing Then dictionaries.Remove(themeDictionary)
                 themeDictionary = newDictionary
-                OnPropertyChanged("ThemeSource")
             End Set
         End Property
     End Class

@@ -10,7 +10,7 @@ Namespace FirstFloor.ModernUI.Windows
         Sub OnNavigatedFrom(e As NavigationEventArgs)
         ''' <summary>Called on the new page once the frame shows it.</summary>
         Sub OnNavigatedTo(e As NavigationEventArgs)
-        ''' <summary>Called on the old page before the frame leaves it; setting Cancel keeps it.</summary>
+        ''' <summary>Not called by this frame: every page of the program leaves it empty.</summary>
         Sub OnNavigatingFrom(e As NavigatingCancelEventArgs)
     End Interface
 End Namespace

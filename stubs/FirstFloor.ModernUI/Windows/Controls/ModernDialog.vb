@@ -1,6 +1,5 @@
 ' Stand-in for FirstFloor.ModernUI (not served by NuGet here): only the members MicroVK uses.
 ' Its look (Content above a right-aligned row of Buttons) is in Themes/Generic.xaml.
-Imports System.Globalization
 
 Namespace FirstFloor.ModernUI.Windows.Controls
     ''' <summary>A dialog window: Title, Content, and a row of Buttons (by default one that closes it).</summary>
@@ -23,7 +22,7 @@ Namespace FirstFloor.ModernUI.Windows.Controls
             End If
             WindowStartupLocation = If(Owner Is Nothing, WindowStartupLocation.CenterScreen, WindowStartupLocation.CenterOwner)
 
-            Dim closeButton = MakeButton(Caption("Close", "Закрыть"))
+            Dim closeButton = MakeButton("Закрыть")
             AddHandler closeButton.Click, Sub(sender As Object, e As RoutedEventArgs) Close()
             Buttons = New Button() {closeButton}
         End Sub
@@ -39,18 +38,14 @@ Namespace FirstFloor.ModernUI.Windows.Controls
         End Property
 
         ''' <summary>
-        ''' Shows text in a modal dialog with the buttons that the MessageBoxButton names and returns
-        ''' the one pressed (None when the window was closed otherwise).
+        ''' Shows text in a modal dialog with Yes and No for YesNo, else OK, and returns the one
+        ''' pressed (None when the window was closed otherwise).
         ''' </summary>
-        Public Shared Function ShowMessage(text As String, title As String, button As MessageBoxButton, Optional owner As Window = Nothing) As MessageBoxResult
+        Public Shared Function ShowMessage(text As String, title As String, button As MessageBoxButton) As MessageBoxResult
             Dim dialog As New ModernDialog With {
                 .Title = title,
                 .Content = New TextBlock With {.Text = text, .TextWrapping = TextWrapping.Wrap, .MaxWidth = 480}
             }
-            If owner IsNot Nothing Then
-                dialog.Owner = owner
-                dialog.WindowStartupLocation = WindowStartupLocation.CenterOwner
-            End If
 
             Dim result = MessageBoxResult.None
             Dim answer = Function(caption As String, value As MessageBoxResult) As Button
@@ -62,20 +57,11 @@ Namespace FirstFloor.ModernUI.Windows.Controls
                              Return b
                          End Function
 
-            Dim ok = Function() answer(Caption("OK", "ОК"), MessageBoxResult.OK)
-            Dim cancel = Function() answer(Caption("Cancel", "Отмена"), MessageBoxResult.Cancel)
-            Dim yes = Function() answer(Caption("Yes", "Да"), MessageBoxResult.Yes)
-            Dim no = Function() answer(Caption("No", "Нет"), MessageBoxResult.No)
-            Select Case button
-                Case MessageBoxButton.OKCancel
-                    dialog.Buttons = New Button() {ok(), cancel()}
-                Case MessageBoxButton.YesNo
-                    dialog.Buttons = New Button() {yes(), no()}
-                Case MessageBoxButton.YesNoCancel
-                    dialog.Buttons = New Button() {yes(), no(), cancel()}
-                Case Else
-                    dialog.Buttons = New Button() {ok()}
-            End Select
+            If button = MessageBoxButton.YesNo Then
+                dialog.Buttons = New Button() {answer("Да", MessageBoxResult.Yes), answer("Нет", MessageBoxResult.No)}
+            Else
+                dialog.Buttons = New Button() {answer("ОК", MessageBoxResult.OK)}
+            End If
 
             dialog.ShowDialog()
             Return result
@@ -83,11 +69,6 @@ Namespace FirstFloor.ModernUI.Windows.Controls
 
         Private Shared Function MakeButton(caption As String) As Button
             Return New Button With {.Content = caption, .MinWidth = 80, .Margin = New Thickness(8, 0, 0, 0)}
-        End Function
-
-        ''' <summary>The button caption in Russian when the user interface is Russian, else in English.</summary>
-        Private Shared Function Caption(english As String, russian As String) As String
-            Return If(CultureInfo.CurrentUICulture.TwoLetterISOLanguageName = "ru", russian, english)
         End Function
     End Class
 End Namespace

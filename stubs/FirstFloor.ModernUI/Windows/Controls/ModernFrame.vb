@@ -1,12 +1,13 @@
 ' Stand-in for FirstFloor.ModernUI (not served by NuGet here): only the members MicroVK uses.
-' Loads pages synchronously; no history, no transitions.
+' Loads pages synchronously and keeps each loaded page; no history, no transitions.
 Imports FirstFloor.ModernUI.Windows.Navigation
 
 Namespace FirstFloor.ModernUI.Windows.Controls
     ''' <summary>
     ''' Shows the page that its Source names. The page is loaded with Application.LoadComponent
     ''' from the path part of the Uri (relative to the application); the part after '#' is handed
-    ''' to the page as a fragment. IContent pages are told of each step.
+    ''' to the page as a fragment. IContent pages are told of each step. A page once loaded is kept
+    ''' by its path and shown again when its path comes back; a Source of Nothing forgets them.
     ''' </summary>
     Public Class ModernFrame
         Inherits ContentControl
@@ -17,8 +18,8 @@ Namespace FirstFloor.ModernUI.Windows.Controls
 
         ''' <summary>Path part of the Uri of the page now shown; Nothing when there is none.</summary>
         Private currentPath As String
-        ''' <summary>Set while a cancelled navigation puts the old Source back.</summary>
-        Private isResettingSource As Boolean
+        ''' <summary>The pages loaded so far, by path.</summary>
+        Private ReadOnly pages As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         Public Property Source As Uri
             Get
@@ -30,15 +31,13 @@ Namespace FirstFloor.ModernUI.Windows.Controls
         End Property
 
         Private Shared Sub OnSourceChanged(d As DependencyObject, e As DependencyPropertyChangedEventArgs)
-            DirectCast(d, ModernFrame).Navigate(DirectCast(e.OldValue, Uri), DirectCast(e.NewValue, Uri))
+            DirectCast(d, ModernFrame).Navigate(DirectCast(e.NewValue, Uri))
         End Sub
 
-        Private Sub Navigate(oldSource As Uri, newSource As Uri)
-            If isResettingSource Then Return
-
+        Private Sub Navigate(newSource As Uri)
             Dim path As String = Nothing
             Dim fragment As String = Nothing
-            If newSource IsNot Nothing Then SplitUri(newSource, path, fragment)
+            If newSource IsNot Nothing Then SplitUri(newSource, path, fragment) Else pages.Clear()
 
             ' Same page, only the fragment differs: the loaded page stays and gets the new fragment.
             If path IsNot Nothing AndAlso Content IsNot Nothing AndAlso
@@ -51,42 +50,20 @@ Namespace FirstFloor.ModernUI.Windows.Controls
             End If
 
             Dim oldPage = TryCast(Content, IContent)
-            If oldPage IsNot Nothing Then
-                Dim navigating As New NavigatingCancelEventArgs(newSource)
-                oldPage.OnNavigatingFrom(navigating)
-                If navigating.Cancel Then
-                    isResettingSource = True
-                    Try
-                        SetCurrentValue(SourceProperty, oldSource)
-                    Finally
-                        isResettingSource = False
-                    End Try
-                    Return
-                End If
-            End If
-
             Dim newContent As Object = Nothing
-            If path IsNot Nothing Then
-                Try
-                    newContent = Application.LoadComponent(New Uri(path, UriKind.Relative))
-                Catch ex As Exception
-                    ' A page that cannot be loaded shows why, instead of ending the program.
-                    newContent = New TextBlock With {
-                        .Text = "Cannot load " & path & ": " & ex.Message,
-                        .TextWrapping = TextWrapping.Wrap,
-                        .Margin = New Thickness(8)
-                    }
-                End Try
+            If path IsNot Nothing AndAlso Not pages.TryGetValue(path, newContent) Then
+                newContent = Application.LoadComponent(New Uri(path, UriKind.Relative))
+                pages(path) = newContent
             End If
 
-            If oldPage IsNot Nothing Then oldPage.OnNavigatedFrom(New NavigationEventArgs(newSource, newContent))
+            If oldPage IsNot Nothing Then oldPage.OnNavigatedFrom(New NavigationEventArgs())
 
             Content = newContent
             currentPath = path
 
             Dim newPage = TryCast(newContent, IContent)
             If newPage IsNot Nothing Then
-                newPage.OnNavigatedTo(New NavigationEventArgs(newSource, newContent))
+                newPage.OnNavigatedTo(New NavigationEventArgs())
                 If fragment IsNot Nothing Then newPage.OnFragmentNavigation(New FragmentNavigationEventArgs(fragment))
             End If
         End Sub

@@ -55,7 +55,8 @@ Partial Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' Shows the first menu entry and loads the signed-in user (with a stored token, or after sign-in).
+    ''' Shows the first menu entry, loads the signed-in user (with a stored token, or after sign-in) and
+    ''' then starts receiving the server's events.
     ''' </summary>
     Public Async Sub OpenMainContent()
         Dim first = MenuPanel.Children.OfType(Of Button).FirstOrDefault()
@@ -63,6 +64,16 @@ Partial Public Class MainWindow
         OtherApi.MyUser = (Await Api.Users.Get("", "photo_50,sex"))?.FirstOrDefault()
         ' The previews of NotificationPage name the signed-in user through UserManager.
         UserManager.Add(OtherApi.MyUser)
+        LongPoll.LongPollServerParser.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the unread mark that message pop-ups put on the taskbar button.
+    ''' </summary>
+    Private Sub MainWindow_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        If TrayIconManager.UnreadLocalEvent = 0 Then Return
+        TaskbarItemInfo.ProgressValue = 0
+        TrayIconManager.SetUnreadTaskBarEvent(0)
     End Sub
 #End Region
 

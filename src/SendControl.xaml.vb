@@ -126,6 +126,7 @@ Partial Public Class SendControl
                         .date = DateTimeOffset.Now.ToUnixTimeSeconds.ToString})
                     ' Sending ends the typing shown for this user.
                     If user_id > 0 Then MessagesManager.GetUserDialog(user_id)?.SetActivity(False)
+                    NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = user_id, .chat_id = chat_id, .type = 41, .text = My.Resources.SendSuccessfully, .tag = "user_id=" & user_id}}.ToList, False, False)
                 End If
             Case SendControlType.WallComment
                 isSent = (Await Api.Wall.CreateComment(CommentSettings1.OwnerId, CommentSettings1.PostId, t, 0, attachments)) IsNot Nothing

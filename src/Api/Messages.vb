@@ -50,6 +50,10 @@ Public Class Messages
         Return Await MicroVkApi.GetResponse(Of lastActivity)("messages.getLastActivity", {{"user_id", user_id.ToString}}, False)
     End Function
 
+    Public Shared Async Function GetLongPollServer() As Task(Of LongPollServer)
+        Return Await MicroVkApi.GetResponse(Of LongPollServer)("messages.getLongPollServer", {{"lp_version", MicroVKConst.LpVersion.ToString}}, False)
+    End Function
+
     ''' <summary>
     ''' Loads a page of dialogs into DialogsList and DialogsDictionary; a dialog already loaded is
     ''' replaced in place. Users not yet known are fetched first, so each user dialog has its user.

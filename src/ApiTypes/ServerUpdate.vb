@@ -59,6 +59,8 @@ Public Class ServerUpdate
                 If _raw.Count > 6 Then
                     attachments = New List(Of LPAtachment)
                     fwd = _raw(6)("fwd")
+                    ' In a chat the sender is not in the peer id but in the extra field "from".
+                    If chat_id > 0 Then user_id = MyExtension.ToInt(_raw(6)("from"))
                     For Each ej As JProperty In _raw(6).Children
                         If ej.Name Like "attach*_type" Then
                             ' "attach2_type" gives "2", and the matching payload is then read from
@@ -96,15 +98,6 @@ Public Class ServerUpdate
                 ' @FriendOffline:	$user_id,	$flags,	$timestamp
                 user_id = CInt(_raw(1)) * -1
                 platform_id = _raw(2)
-                If type = LongPollEvent.FriendOnline Then
-                    ' Building this update already changes the online state held by UserManager.
-                    UserManager.UpdateOnline(user_id, True)
-                ElseIf type = LongPollEvent.FriendOffline Then
-                    UserManager.UpdateOnline(user_id, False)
-                Else
-                    Return
-                End If
-
 
             Case LongPollEvent.Typing, LongPollEvent.UserTypesTextInChat, LongPollEvent.RecordsAudio '@UserTyping:
                 '[61, $user_id, $flags]	$user_id (При добавлении флага 0 offset)	Пользователь $user_id печатает в диалоге
@@ -117,12 +110,5 @@ Public Class ServerUpdate
             Case Else
         End Select
     End Sub
-End Class
-
-Public Class LongPollServerParser
-    ''' <summary>
-    ''' The largest message id seen so far (message.id raises it).
-    ''' </summary>
-    Public Shared MaxMsgId As Integer
 End Class
 End Namespace

@@ -1,5 +1,6 @@
 Imports MicroVK.Api.Enums
 Imports MicroVK.ApiTypes
+Imports MicroVK.LongPoll
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>
@@ -8,11 +9,12 @@ Imports Newtonsoft.Json.Linq
 Public Class ServerUpdateTests
     <Fact>
     Public Sub NewMessageInAChatIsReadAndApplied()
-        Dim u As New ServerUpdate(JArray.Parse("[4, 123, 3, 2000000005, 1500000000, ""a&lt;br&gt;b"", {""attach1_type"":""photo"",""attach1"":""1_2"",""fwd_count"":""2""}, 99]"))
+        Dim u As New ServerUpdate(JArray.Parse("[4, 123, 3, 2000000005, 1500000000, ""a&lt;br&gt;b"", {""attach1_type"":""photo"",""attach1"":""1_2"",""fwd_count"":""2"",""from"":""42""}, 99]"))
 
         Assert.Equal(LongPollEvent.NewMessage, u.type)
         Assert.Equal(5, u.chat_id)
-        Assert.Equal(0, u.user_id)
+        ' In a chat the sender comes from the extra field "from".
+        Assert.Equal(42, u.user_id)
         Assert.Equal("a" & vbNewLine & "b", u.text)
         Assert.Equal("1_2", u.attachments.Single.attach)
         Assert.Equal(2, u.fwd_count)
@@ -41,5 +43,23 @@ Public Class ServerUpdateTests
         Assert.Equal(9, New ServerUpdate(JArray.Parse("[80, 9, 0]")).count)
         Dim flags As New ServerUpdate(JArray.Parse("[3, 120, 1, 42]"))
         Assert.Equal(Api.Messages.MessageFlags.Unread, flags.flags)
+    End Sub
+
+    <Fact>
+    Public Sub RecordedAnswerGivesThePopUps()
+        ' An a_check answer (mode 2): messages in a dialog and in a chat, a friend online from
+        ' Windows 10, then typing.
+        Dim answer = Newtonsoft.Json.JsonConvert.DeserializeObject(Of LongPoolServerUpdates)("{""ts"":1840000002,""updates"":[" &
+            "[4,501,1,42,1500000000,""Привет"",{""title"":"" ... ""}]," &
+            "[4,502,1,2000000005,1500000001,""Всем"",{""title"":""Чат"",""from"":""43""}]," &
+            "[8,-42,6,1500000002],[61,42,1]]}")
+        Dim n = answer.infos.Select(Function(u) LongPollServerParser.ToNotification(u)).ToList
+
+        Assert.Equal({4, 40, 8, 61}, n.Select(Function(i) i.type))
+        Assert.Equal({42, 43, 42, 42}, n.Select(Function(i) i.user_id))
+        Assert.Equal({0, 5, 0, 0}, n.Select(Function(i) i.chat_id))
+        Assert.Equal({"Привет", "Всем"}, n.Take(2).Select(Function(i) i.text))
+        Assert.Equal("user_id=43", n(1).tag)
+        Assert.Equal("(" & Api.Messages.DeviceNames(6) & ")", n(2).text)
     End Sub
 End Class

@@ -71,7 +71,7 @@ Public Class LongPollServerParser
 
     ''' <summary>
     ''' A new message joins its open dialog and its row of the dialog list; a reset Unread flag marks
-    ''' the held message read; a friend's online state and typing reach UserManager and the dialog.
+    ''' the held message read; typing reaches the dialog.
     ''' Then the pop-up, if any, goes to ShowNotify.
     ''' </summary>
     Private Shared Sub Apply(u As ServerUpdate)
@@ -99,9 +99,6 @@ Public Class LongPollServerParser
                     held.read_state = True
                     n.text = held.body
                 End If
-            Case LongPollEvent.FriendOnline, LongPollEvent.FriendOffline
-                ' Here on the UI thread, not in ServerUpdate, which is built where the answer is parsed.
-                UserManager.UpdateOnline(u.user_id, u.type = LongPollEvent.FriendOnline)
             Case LongPollEvent.Typing, LongPollEvent.UserTypesTextInChat
                 openDialog?.SetActivity(True, u.user_id)
         End Select

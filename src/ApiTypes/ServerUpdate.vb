@@ -98,6 +98,15 @@ Public Class ServerUpdate
                 ' @FriendOffline:	$user_id,	$flags,	$timestamp
                 user_id = CInt(_raw(1)) * -1
                 platform_id = _raw(2)
+                If type = LongPollEvent.FriendOnline Then
+                    ' Building this update already changes the online state held by UserManager.
+                    UserManager.UpdateOnline(user_id, True)
+                ElseIf type = LongPollEvent.FriendOffline Then
+                    UserManager.UpdateOnline(user_id, False)
+                Else
+                    Return
+                End If
+
 
             Case LongPollEvent.Typing, LongPollEvent.UserTypesTextInChat, LongPollEvent.RecordsAudio '@UserTyping:
                 '[61, $user_id, $flags]	$user_id (При добавлении флага 0 offset)	Пользователь $user_id печатает в диалоге

@@ -103,29 +103,58 @@ Public NotInheritable Class ControlNotifyListSetting
     Private Async Sub SetSelectedFriends()
 
         ' Indexes follow the XAML item order: 0 All, 1 Favorites, 2 Ignored.
-        Dim query = MicroVKDB.Client.Table(Of NoticeSettings)()
-        If FriendsListBox1.SelectedIndex = 1 Then
-            query = query.Where(Function(s) s.Favorite = True)
-        ElseIf FriendsListBox1.SelectedIndex <> 0 Then
-            query = query.Where(Function(s) s.Ignore = True)
-        End If
-        Dim sttngs = Await query.ToListAsync
+        If FriendsListBox1.SelectedIndex = 0 Then
 
-        If sttngs IsNot Nothing AndAlso sttngs.Any() Then
-            ' Reverses the key format: "c5" gives chat_id 5 with id 0, and "123" gives id 123.
-            ' Every row has a stored entry, so each one starts ticked.
-            Dim users As List(Of ApiTypes.UserSelect) = sttngs.Select(Function(settings) New ApiTypes.UserSelect() With {
-                    .id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), 0, settings.Id.ToInt),
-                    .chat_id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), settings.Id.Substring(1).ToInt, 0),
-                    .first_name = settings.first_name,
-                    .last_name = settings.last_name,
-                    .photo_50 = settings.photo, .IsSelected = True
-                }).ToList()
+            Dim sttngs = Await MicroVKDB.Client.Table(Of NoticeSettings)().ToListAsync
 
-            FriendSelectControl1.SetSelectedUsers(users)
+            If sttngs IsNot Nothing AndAlso sttngs.Any() Then
+                ' Reverses the key format: "c5" gives chat_id 5 with id 0, and "123" gives id 123.
+                ' Every row has a stored entry, so each one starts ticked.
+                Dim users As List(Of ApiTypes.UserSelect) = sttngs.Select(Function(settings) New ApiTypes.UserSelect() With {
+                        .id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), 0, settings.Id.ToInt),
+                        .chat_id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), settings.Id.Substring(1).ToInt, 0),
+                        .first_name = settings.first_name,
+                        .last_name = settings.last_name,
+                        .photo_50 = settings.photo, .IsSelected = True
+                    }).ToList()
+
+                FriendSelectControl1.SetSelectedUsers(users)
+            Else
+                FriendSelectControl1.ClearSelectedUsers()
+            End If
+        ElseIf FriendsListBox1.SelectedIndex = 1 Then
+            Dim sttngs = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Favorite = True).ToListAsync
+            If sttngs IsNot Nothing AndAlso sttngs.Any() Then
+                Dim users As List(Of ApiTypes.UserSelect) = sttngs.Select(Function(settings) New ApiTypes.UserSelect() With {
+                        .id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), 0, settings.Id.ToInt),
+                        .chat_id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), settings.Id.Substring(1).ToInt, 0),
+                        .first_name = settings.first_name,
+                        .last_name = settings.last_name,
+                        .photo_50 = settings.photo, .IsSelected = True
+                    }).ToList()
+
+                FriendSelectControl1.SetSelectedUsers(users)
+            Else
+                FriendSelectControl1.ClearSelectedUsers()
+            End If
         Else
-            FriendSelectControl1.ClearSelectedUsers()
+            Dim sttngs = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Ignore = True).ToListAsync
+            If sttngs IsNot Nothing AndAlso sttngs.Any() Then
+                Dim users As List(Of ApiTypes.UserSelect) = sttngs.Select(Function(settings) New ApiTypes.UserSelect() With {
+                        .id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), 0, settings.Id.ToInt),
+                        .chat_id = If(settings.Id.StartsWith("c", StringComparison.Ordinal), settings.Id.Substring(1).ToInt, 0),
+                        .first_name = settings.first_name,
+                        .last_name = settings.last_name,
+                        .photo_50 = settings.photo, .IsSelected = True
+                    }).ToList()
+
+                FriendSelectControl1.SetSelectedUsers(users)
+            Else
+                FriendSelectControl1.ClearSelectedUsers()
+            End If
         End If
+
+
     End Sub
 
     Public Sub UpdateVisiblity()

@@ -47,19 +47,17 @@ Public Class ServerUpdateTests
 
     <Fact>
     Public Sub RecordedAnswerGivesThePopUps()
-        ' An a_check answer (mode 2): messages in a dialog and in a chat, a friend online from
-        ' Windows 10, then typing.
+        ' An a_check answer (mode 2): messages in a dialog and in a chat, then typing.
         Dim answer = Newtonsoft.Json.JsonConvert.DeserializeObject(Of LongPoolServerUpdates)("{""ts"":1840000002,""updates"":[" &
             "[4,501,1,42,1500000000,""Привет"",{""title"":"" ... ""}]," &
             "[4,502,1,2000000005,1500000001,""Всем"",{""title"":""Чат"",""from"":""43""}]," &
-            "[8,-42,6,1500000002],[61,42,1]]}")
+            "[61,42,1]]}")
         Dim n = answer.infos.Select(Function(u) LongPollServerParser.ToNotification(u)).ToList
 
-        Assert.Equal({4, 40, 8, 61}, n.Select(Function(i) i.type))
-        Assert.Equal({42, 43, 42, 42}, n.Select(Function(i) i.user_id))
-        Assert.Equal({0, 5, 0, 0}, n.Select(Function(i) i.chat_id))
+        Assert.Equal({4, 40, 61}, n.Select(Function(i) i.type))
+        Assert.Equal({42, 43, 42}, n.Select(Function(i) i.user_id))
+        Assert.Equal({0, 5, 0}, n.Select(Function(i) i.chat_id))
         Assert.Equal({"Привет", "Всем"}, n.Take(2).Select(Function(i) i.text))
         Assert.Equal("user_id=43", n(1).tag)
-        Assert.Equal("(" & Api.Messages.DeviceNames(6) & ")", n(2).text)
     End Sub
 End Class

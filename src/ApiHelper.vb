@@ -219,9 +219,8 @@ Public Class ApiHelper
     Public Shared Sub ProcessingDialogs(dialogs As IEnumerable(Of dialog))
         If dialogs Is Nothing Then Return
         For Each dialog In dialogs
-            ' If dialog or message is Nothing, the comparison is Nothing and AndAlso skips the
-            ' user lookup.
-            If dialog?.message?.chat_id = 0 AndAlso UserManager.Contains(dialog.message.user_id) Then
+            ' A dialog without a message is skipped before the user lookup.
+            If dialog?.message IsNot Nothing AndAlso dialog.message.chat_id = 0 AndAlso UserManager.Contains(dialog.message.user_id) Then
                 dialog.verified = UserManager.GetUser(dialog.message.user_id).verified
             End If
         Next

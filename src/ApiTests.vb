@@ -35,19 +35,18 @@ Public Class ApiTests
         If cachePath.IsNullOrEmpty Then
             ' Walks three levels up from the working directory, e.g. Sln\Proj\bin\Debug gives Sln.
             Dim parent As DirectoryInfo = Directory.GetParent(Directory.GetParent(Directory.GetParent(Directory.GetCurrentDirectory()).FullName).FullName)
-            cachePath = parent.FullName
             ' Throws unless the solution file is found there, so responses are never written
-            ' outside the source tree.
-            If Not File.Exists(Path.Combine(cachePath, "MicroVK.sln")) Then Throw New Exception()
-            cachePath = Path.Combine(cachePath, "ApiCache")
+            ' outside the source tree; cachePath stays empty then, and the next call checks again.
+            If Not File.Exists(Path.Combine(parent.FullName, "MicroVK.sln")) Then Throw New Exception()
+            cachePath = Path.Combine(parent.FullName, "ApiCache")
         End If
     End Sub
 
     ''' <summary>
-    ''' Callers cannot await this Async Sub, so the file may still be writing when the next request
-    ''' starts.
+    ''' The returned task carries any failure (no solution file, a method name without a dot, the
+    ''' file still open by an earlier save) to the caller instead of the dispatcher.
     ''' </summary>
-    Async Shared Sub Save(Of T)(vkResponse As VKResponse(Of T), method As String, postString As String)
+    Async Shared Function Save(Of T)(vkResponse As VKResponse(Of T), method As String, postString As String) As Task
         Init()
         ' The method must contain a dot; "messages.get" is saved as ApiCache\messages\get.json,
         ' and a name without a dot throws.
@@ -61,7 +60,7 @@ Public Class ApiTests
         ' Each call overwrites the file for that method, whatever postString holds, so only the
         ' latest response is kept.
         Await WriteTextAsync(Path.Combine(dirPath, name), deserializeObjectAsync)
-    End Sub
+    End Function
 
     Async Shared Function WriteTextAsync(filePath As String, text As String) As Task
         Dim encodedText As Byte() = Encoding.UTF8.GetBytes(text)

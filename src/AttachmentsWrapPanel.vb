@@ -61,7 +61,10 @@ Public Class AttachmentsWrapPanel
 
                     Dim xxx As Double = 0
                     For j = start To i
+                        ' The row's first item was counted in the total height before this resize.
+                        If j = start AndAlso j < i Then height -= sizes(j).Height
                         sizes(j) = New Size(attcahments(j).Width, attcahments(j).Height).LimitHeight(maxSize.Height, True)
+                        If j = start AndAlso j < i Then height += sizes(j).Height
                         xxx += sizes(j).Width
                         If j = i Then
                             If xxx = constraint.Width Then
@@ -152,8 +155,8 @@ Public Class AttachmentsWrapPanel
             mrh = cy + element.DesiredSize.Height
         Next
 
-        ' Width is always reported as 400; height reaches the bottom of the last child.
-        Return New Size(400, mrh)
+        ' The rows fill the arranged width; height reaches the bottom of the last child.
+        Return New Size(finalSize.Width, mrh)
     End Function
 
 End Class

@@ -95,7 +95,9 @@ Public NotInheritable Class ControlFriendsLists
 		' Clears the profile on the right, since that friend may not belong to the newly
 		' chosen list.
 		ModernFrame1.Source = Nothing
-		Me.FriendsViewListBox1.ItemsSource = (Await MicroVK.Api.Friends.Get("", "", "", {MicroVK.Api.Enums.fields.photo_100}, "", listItem.id, "name"))?.items
+		Dim members = (Await MicroVK.Api.Friends.Get("", "", "", {MicroVK.Api.Enums.fields.photo_100}, "", listItem.id, "name"))?.items
+		' A list chosen while this one loaded keeps its own members.
+		If listItem.id = Me._id Then Me.FriendsViewListBox1.ItemsSource = members
 	End Sub
 
 End Class

@@ -29,9 +29,10 @@ Public Class DelayedTextBox
     End Sub
 
     Protected Overrides Sub OnTextChanged(e As TextChangedEventArgs)
-        ' Stop then Start resets the countdown.
-        _timer1.[Stop]()
-        _timer1.Start()
+        ' Stop then Start resets the countdown. Text set in markup arrives before OnInitialized
+        ' makes the timer, and starts no countdown.
+        _timer1?.[Stop]()
+        _timer1?.Start()
         MyBase.OnTextChanged(e)
     End Sub
 

@@ -8,7 +8,7 @@ Public Class FileUtils
     Public Shared Async Function ReadTextAsync(filePath As String) As Task(Of String)
         Try
             If Not File.Exists(filePath) Then Return String.Empty
-            Using sourceStream As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read, FileShare.Write)
+            Using sourceStream As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 Dim result As Byte() = New Byte(sourceStream.Length - 1) {}
                 Await sourceStream.ReadAsync(result, 0, sourceStream.Length)
                 Dim encoding = New UTF8Encoding(False)
@@ -24,7 +24,7 @@ Public Class FileUtils
         End Try
     End Function
 
-    Public Shared Async Sub WriteTextAsync(filePath As String, text As String)
+    Public Shared Async Function WriteTextAsync(filePath As String, text As String) As Task
         Try
             Using sourceStream As FileStream = File.Open(filePath, FileMode.Create, FileAccess.Write)
                 Dim result As Byte() = Encoding.UTF8.GetBytes(text)
@@ -33,7 +33,7 @@ Public Class FileUtils
         Catch ex As Exception
             MetricaManager.ReportError(ex.Message, ex)
         End Try
-    End Sub
+    End Function
 
     Public Shared Async Function ReadJsonAsync(Of T As New)(filePath As String) As Task(Of T)
         Try
@@ -51,9 +51,12 @@ Public Class FileUtils
         End Try
     End Function
 
-    Public Shared Async Sub WriteJsonAsync(filePath As String, o As Object)
+    ''' <summary>
+    ''' Awaiting the task keeps a second save or a read of the file from meeting it still open.
+    ''' </summary>
+    Public Shared Async Function WriteJsonAsync(filePath As String, o As Object) As Task
         Dim fname = filePath
         Dim write = Await MyJsonConvert.SerializeObjectAsync(o)
-        WriteTextAsync(fname, write)
-    End Sub
+        Await WriteTextAsync(fname, write)
+    End Function
 End Class

@@ -62,7 +62,7 @@ Public Class FriendSelectControl
         FriendsViewListBox1.SelectedItem = userSelect
         If userSelect IsNot Nothing Then
             ' Indexer assignment overwrites an existing key where Add would throw.
-            FriendDictionary(userSelect.id) = userSelect
+            FriendDictionary(If(userSelect.chat_id > 0, userSelect.chat_id, userSelect.id)) = userSelect
             SelectedCountRun.Text = FriendDictionary.Count.ToString()
         End If
         RaiseEvent CheckedFriend()
@@ -72,7 +72,8 @@ Public Class FriendSelectControl
         Dim userSelect = TryCast((TryCast(e.OriginalSource, CheckBox))?.Tag, UserSelect)
         FriendsViewListBox1.SelectedItem = userSelect
         If userSelect IsNot Nothing Then
-            FriendDictionary.Remove(userSelect.id)
+            ' Keyed as SetSelectedUsers keys them: chat_id when positive, otherwise id.
+            FriendDictionary.Remove(If(userSelect.chat_id > 0, userSelect.chat_id, userSelect.id))
             SelectedCountRun.Text = FriendDictionary.Count.ToString()
         End If
         RaiseEvent UnCheckedFriend()

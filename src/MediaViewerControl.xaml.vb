@@ -23,12 +23,16 @@ Partial Public NotInheritable Class MediaViewerControl
         PreviewImage.Visibility = Visibility.Visible
         _attacment = TryCast(Me.DataContext, ApiTypes.attachment)
 
+        ' A cancelled client stays busy until its completion has run, so the new download takes a
+        ' new client.
+        If _webClient IsNot Nothing AndAlso _webClient.IsBusy Then
+            _webClient.CancelAsync()
+            _webClient = Nothing
+        End If
         If _webClient Is Nothing Then
             _webClient = New WebClient()
             AddHandler _webClient.DownloadProgressChanged, AddressOf _webClient_DownloadProgressChanged
             AddHandler _webClient.DownloadFileCompleted, AddressOf _webClient_DownloadFileCompleted
-        ElseIf _webClient.IsBusy Then
-            _webClient.CancelAsync()
         End If
 
         If _attacment Is Nothing Then Return
@@ -64,6 +68,8 @@ Partial Public NotInheritable Class MediaViewerControl
     ''' file, so a partial one is never played and the next load downloads again.
     ''' </summary>
     Private Sub _webClient_DownloadFileCompleted(sender As Object, e As AsyncCompletedEventArgs)
+        ' A replaced client's cancelled download no longer belongs to _fileName.
+        If sender IsNot _webClient Then Return
 
         If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso File.Exists(_fileName & ".tmp") Then
             ' File.Move fails if the target exists. File.Delete does nothing for a missing file.

@@ -31,10 +31,10 @@ Public Class MicroVKSetting
 
 
     ''' <summary>
-    ''' Errors raised while preparing the folder are reported, not thrown, so callers never see a
-    ''' failed save.
+    ''' Errors raised while preparing the folder or writing are reported, not thrown, so callers
+    ''' never see a failed save. The task ends once the file is written.
     ''' </summary>
-    Public Shared Sub SaveSettings(name As String, value As Object, Optional isConfig As Boolean = False)
+    Public Shared Async Function SaveSettings(name As String, value As Object, Optional isConfig As Boolean = False) As Task
         Dim appDir As String = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "MicroVK"), "Settings")
         Try
             If Not Directory.Exists(appDir) Then
@@ -42,11 +42,11 @@ Public Class MicroVKSetting
             End If
             _appConfigPath = appDir
 
-            FileUtils.WriteJsonAsync(Path.Combine(_appConfigPath, $"{name}{If(isConfig, ".config", "")}.json"), value)
+            Await FileUtils.WriteJsonAsync(Path.Combine(_appConfigPath, $"{name}{If(isConfig, ".config", "")}.json"), value)
         Catch ex As Exception
             MetricaManager.ReportError(ex.Message, ex)
         End Try
-    End Sub
+    End Function
 
 
     ''' <summary>

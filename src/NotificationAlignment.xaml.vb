@@ -59,10 +59,11 @@ Public Class NotificationAlignment
     End Sub
 
     Public Function GetScreenShotFromDisplay(screen As ImageScreen) As System.Windows.Media.Imaging.BitmapSource
-        Dim bmp = New System.Drawing.Bitmap(200, 200, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
-        Dim g = System.Drawing.Graphics.FromImage(bmp)
-        g.CopyFromScreen(screen.Bounds.X, screen.Bounds.Y, 0, 0, screen.Bounds.Size, System.Drawing.CopyPixelOperation.SourceCopy)
-        bmp.Save("C:\Users\jdoe\Pictures\Saved Pictures\test.png", System.Drawing.Imaging.ImageFormat.Png)
+        Dim bmp = New System.Drawing.Bitmap(screen.Bounds.Width, screen.Bounds.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Using g = System.Drawing.Graphics.FromImage(bmp)
+            g.CopyFromScreen(screen.Bounds.X, screen.Bounds.Y, 0, 0, screen.Bounds.Size, System.Drawing.CopyPixelOperation.SourceCopy)
+        End Using
+        bmp.Save(IO.Path.Combine(IO.Path.GetTempPath(), "test.png"), System.Drawing.Imaging.ImageFormat.Png)
         Dim test = BitampEx.BitmapToImageSource(bmp)
         Return test
     End Function

@@ -8,6 +8,8 @@ Public NotInheritable Class NotificationVibro
 
     Private Sub Refresh()
         Dim pad = GamepadManager.GetGamepad
+        ' A message from an earlier refresh goes once the pad is found.
+        ErrorTextBlock.Text = ""
 
         ' The library check decides which message is shown. A missing pad is reported only when
         ' the library is present.

@@ -203,7 +203,7 @@ Public Class NotificationsManager
 
                     ' если настройка есть
                     If Not setting Is Nothing Then
-                        If setting.Favorite AndAlso setting.ActiveNotifications?.Contains(item.type) AndAlso IsEnableNotification Then
+                        If setting.Favorite AndAlso setting.ActiveNotifications?.Contains(item.type) Then
                             IsEnableNotification = True
                         End If
                         ' Ignore is applied after Favorite, so it wins when both are set.

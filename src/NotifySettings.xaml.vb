@@ -164,9 +164,10 @@ Partial Public NotInheritable Class NotifySettings
 
         If n Is Nothing Then
             n = New NoticeSettings With {.Id = Key}
-            n.first_name = u.first_name
-            n.last_name = u.last_name
-            n.photo = u.photo
+            ' A contact found nowhere gets a row without name and photo.
+            n.first_name = u?.first_name
+            n.last_name = u?.last_name
+            n.photo = u?.photo
         End If
 
         ' The code lists are kept only while their mark is checked. Unchecking a mark stores

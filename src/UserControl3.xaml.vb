@@ -9,6 +9,7 @@ Partial Public Class FriendsList
 
     Private MyFragment As String
     Private FriendsCollection1 As ObservableCollection(Of user)
+    Private isLoading As Boolean
 
     ''' <summary>
     ''' Fragment a=, o= or m= followed by the user id: all, online or mutual friends.
@@ -67,23 +68,26 @@ Partial Public Class FriendsList
 
             ' Only a positive multiple of 50 means the last page was full; the next starts at
             ' offset Count, so 100 items ask from 100 while 120 stop.
-            If verticalBar.Value = verticalBar.Maximum And FriendsCollection1.Count > 0 And FriendsCollection1.Count Mod 50 = 0 Then
+            ' A scroll at the bottom while a page is loading would ask for the same offset again.
+            If verticalBar.Value = verticalBar.Maximum And FriendsCollection1.Count > 0 And FriendsCollection1.Count Mod 50 = 0 And Not isLoading Then
+                isLoading = True
                 Dim myFragmentValue = MyFragment.Split("=")(1)
 
                 Select Case MyFragment(0)
                     Case "a" ' все
-                        For Each MyFriend In (Await Api.Friends.Get(myFragmentValue, FriendsCollection1.Count, 50, FriendFields))?.items
+                        For Each MyFriend In If((Await Api.Friends.Get(myFragmentValue, FriendsCollection1.Count, 50, FriendFields))?.items, New List(Of user))
                             FriendsCollection1.Add(MyFriend)
                         Next
                     Case "o" ' Online
-                        For Each MyFriend In Await Api.Friends.GetOnline(myFragmentValue, FriendsCollection1.Count)
+                        For Each MyFriend In If(Await Api.Friends.GetOnline(myFragmentValue, FriendsCollection1.Count), New ObservableCollection(Of user))
                             FriendsCollection1.Add(MyFriend)
                         Next
                     Case "m" ' Вместе
-                        For Each MyFriend In Await Api.Friends.GetMutual(myFragmentValue, FriendsCollection1.Count)
+                        For Each MyFriend In If(Await Api.Friends.GetMutual(myFragmentValue, FriendsCollection1.Count), New ObservableCollection(Of user))
                             FriendsCollection1.Add(MyFriend)
                         Next
                 End Select
+                isLoading = False
             End If
 
         End If

@@ -10,7 +10,7 @@ Public Class WebBrowserHelper
         New PropertyMetadata(New PropertyChangedCallback(AddressOf DisableErrorChanged)))
 
     Private Shared Sub DisableErrorChanged(d As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        HideScriptErrors(TryCast(d, WebBrowser), True)
+        HideScriptErrors(TryCast(d, WebBrowser), CBool(e.NewValue))
     End Sub
 
     Public Shared Function GetDisableError(element As DependencyObject) As Boolean

@@ -8,7 +8,7 @@ Module audio
     End Function
 
     Async Function AudioSearch(q As String, offset As String) As Task(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))
-        Dim qw = Await VkPost("audio.search", "q=" & q & "&auto_complete=1&offset=" & offset)
+        Dim qw = Await VkPost("audio.search", "q=" & NetHelper.UrlEncode(q) & "&auto_complete=1&offset=" & offset)
         Dim items = Await MyJsonConvert.DeserializeObjectAsync(Of ObjectModel.ObservableCollection(Of ApiTypes.audio))(qw("items").ToString)
         Return items
     End Function

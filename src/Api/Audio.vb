@@ -31,7 +31,7 @@ Namespace Api
         ''' auto_complete is always sent as "1", and an empty offset is still passed along.
         ''' </summary>
         Public Shared Async Function Search(q As String, Optional offset As String = "") As Task(Of VKList(Of ApiTypes.audio))
-            Return Await MicroVkApi.GetResponse(Of VKList(Of ApiTypes.audio))("audio.search", New String(,) {{"q", q}, {"auto_complete", "1"}, {"offset", offset}}, False)
+            Return Await MicroVkApi.GetResponse(Of VKList(Of ApiTypes.audio))("audio.search", New String(,) {{"q", q.UrlEncode}, {"auto_complete", "1"}, {"offset", offset}}, False)
         End Function
         ''' <summary>
         ''' The raw JToken goes back unread, leaving the result to the caller.

@@ -14,8 +14,8 @@ Public Class Docs
     End Function
 
     Public Shared Async Function Save(file As String, Optional title As String = "", Optional tags As String = "") As Task(Of doc())
-        ' Only file goes through NetHelper.UrlEncode; title and tags are passed unchanged.
-        Return Await MicroVkApi.GetResponse(Of doc())("docs.save", {{"file", NetHelper.UrlEncode(file)}, {"title", title}, {"tags", tags}}, False)
+        ' GetResponse sends values as given, so each one goes through NetHelper.UrlEncode.
+        Return Await MicroVkApi.GetResponse(Of doc())("docs.save", {{"file", NetHelper.UrlEncode(file)}, {"title", NetHelper.UrlEncode(title)}, {"tags", NetHelper.UrlEncode(tags)}}, False)
     End Function
 
 End Class

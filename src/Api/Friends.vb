@@ -145,7 +145,7 @@ Friend Class Friends
     Public Shared Async Function Search(q As String) As Task(Of VKList(Of user))
         Dim response = Await MicroVkApi.GetResponse(Of VKList(Of user))("friends.search",
                                                                         New String(,) {
-                                                                            {"q", q}
+                                                                            {"q", q.UrlEncode}
                                                                         }, False)
         Return response
     End Function

@@ -48,12 +48,13 @@ Namespace Api
             Return response
         End Function
 
-        Shared Async Function GetComments(owner_id As String, photo_id As String) As Task(Of List(Of comment))
+        Shared Async Function GetComments(owner_id As String, photo_id As String, Optional offset As Integer = 0) As Task(Of List(Of comment))
             Dim ret As ExVKList(Of comment)
             ' extended=1 makes the response carry profiles and groups, which ProcessingComments
             ' needs.
             ret = Await MicroVkApi.GetResponse(Of ExVKList(Of comment))("photos.getComments", {{"owner_id", owner_id},
                                                                         {"photo_id", photo_id},
+                                                                        {"offset", offset.ToEmptyStringIfZero()},
                                                                         {"extended", "1"}}, False)
             If ret Is Nothing Then Return Nothing
             ' Profiles and groups are attached to the comments here because only the items are

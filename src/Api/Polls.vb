@@ -16,7 +16,8 @@ Public Class Polls
         Return Await MicroVkApi.GetResponse(Of Integer)("polls.addVote", {
                                         {"owner_id", owner_id.ToEmptyStringIfZero},
                                         {"poll_id", poll_id.ToString},
-                                        {"answer_id", answer_id.ToString}
+                                        {"answer_id", answer_id.ToString},
+                                        {"is_board", If(is_board, "1", "")}
                                        }, False)
     End Function
     ''' <summary>
@@ -27,13 +28,15 @@ Public Class Polls
         Return Await MicroVkApi.GetResponse(Of Integer)("polls.deleteVote", {
                                         {"owner_id", owner_id.ToEmptyStringIfZero},
                                         {"poll_id", poll_id.ToString},
-                                        {"answer_id", answer_id.ToString}
+                                        {"answer_id", answer_id.ToString},
+                                        {"is_board", If(is_board, "1", "")}
                                        }, False)
     End Function
     Public Shared Async Function GetById(owner_id As Integer, poll_id As Integer, Optional is_board As Boolean = False) As Task(Of poll)
         Return Await MicroVkApi.GetResponse(Of poll)("polls.getById", {
                                         {"owner_id", owner_id.ToEmptyStringIfZero},
-                                        {"poll_id", poll_id.ToString}
+                                        {"poll_id", poll_id.ToString},
+                                        {"is_board", If(is_board, "1", "")}
                                        }, False)
     End Function
 End Class

@@ -40,8 +40,8 @@ Class Wall
                     {"posts", posts},
                     {"extended", "1"}
                     }, False)
-        ' If GetResponse returns Nothing, so does this method.
-        If data Is Nothing Then Return Nothing
+        ' If GetResponse returns Nothing or an answer without items, so does this method.
+        If data?.items Is Nothing Then Return Nothing
         ApiHelper.ProcessingWallPosts(data.items?.ToList(), data.profiles, data.groups)
         ' ToDictionary throws if two entries share an id. A missing profiles or groups list leaves
         ' its dictionary Nothing, so source_name becomes Nothing.

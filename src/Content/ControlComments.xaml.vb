@@ -101,8 +101,8 @@ Partial Public Class ControlComments
                 Dim comments = Await Wall.GetComments(owner_id, post_id, startProm, offset, 50)
                 commentBuffer = comments.ToObservableCollection
             Case NewsTypes.photo
-                ' No offset is passed, so each call requests the same photo comments.
-                Dim comments = Await Api.Photos.GetComments(owner_id, post_id)
+                ' The next page starts after the comments already shown.
+                Dim comments = Await Api.Photos.GetComments(owner_id, post_id, If(Me._commentsCollection?.Count, 0))
                 commentBuffer = comments.ToObservableCollection
         End Select
 

@@ -16,7 +16,7 @@ Class GetMessageBodyForDialogListConverter
                 res = vi.body
                 ' Line breaks become spaces so the body stays on one line, while the labels added
                 ' below sit on their own lines above it.
-                res = res.Replace(vbCrLf, " ").Replace(vbNewLine, " ")
+                res = res.Replace(vbCrLf, " ").Replace(vbLf, " ")
             End If
 
             ' Each label is put in front of what is built so far. Top to bottom the result is

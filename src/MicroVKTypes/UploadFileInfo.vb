@@ -56,9 +56,9 @@ Namespace MicroVKTypes
             End Get
             Set(value As String)
                 Me._path1 = value
-                ' The lower-cased extension is looked up in the image pattern list. On a match the
-                ' file serves as its own preview.
-                If "|*.jpeg;*.jpg;*.jpeg;*.jpe;*.png;*.gif;*.bmp".Contains(IO.Path.GetExtension(value).ToLower) Then Me.Photo = value
+                ' The lower-cased extension is looked up as a whole pattern ("*.png;") in the image
+                ' pattern list. On a match the file serves as its own preview.
+                If "|*.jpeg;*.jpg;*.jpeg;*.jpe;*.png;*.gif;*.bmp;".Contains("*" & IO.Path.GetExtension(value).ToLower & ";") Then Me.Photo = value
                 ' "photo.JPG" gives Ext "JPG" and Name "photo". The case is kept.
                 Ext = IO.Path.GetExtension(value).Trim("."c)
                 Name = IO.Path.GetFileNameWithoutExtension(value)

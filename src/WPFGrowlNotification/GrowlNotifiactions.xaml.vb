@@ -91,15 +91,15 @@ Public Class GrowlNotifiactions
                     existedSettings.ActiveNotifications = x.ToArray
                 End If
                 ' Favorite is one flag for all types, and ContextMenu_OnOpened needs both it and
-                ' list membership to show a check.
-                existedSettings.Favorite = False
+                ' list membership to show a check, so it stays while other types are left.
+                existedSettings.Favorite = If(existedSettings.ActiveNotifications?.Any, False)
             Else
                 If existedSettings IsNot Nothing AndAlso existedSettings.NotActiveNotifications IsNot Nothing Then
                     Dim x = existedSettings.NotActiveNotifications.ToList
                     x.Remove(parrentContextMenu.Type)
                     existedSettings.NotActiveNotifications = x.ToArray
                 End If
-                existedSettings.Ignore = False
+                existedSettings.Ignore = If(existedSettings.NotActiveNotifications?.Any, False)
             End If
         End If
         Dim res As New Converter.ConverterUserGet

@@ -147,9 +147,8 @@ Public Class GrowlNotification
 
     Public ReadOnly Property UserId() As Integer
         Get
-            ' Requires Content to be a FrameworkElement bound to a Notification; otherwise the
-            ' chain yields no value and Value throws.
-            Return (TryCast(TryCast(Content, FrameworkElement)?.DataContext, Notification)?.user_id).Value
+            ' 0 unless Content is a FrameworkElement bound to a Notification.
+            Return (TryCast(TryCast(Content, FrameworkElement)?.DataContext, Notification)?.user_id).GetValueOrDefault()
         End Get
     End Property
 

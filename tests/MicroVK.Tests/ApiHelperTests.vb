@@ -33,7 +33,7 @@ Public Class ApiHelperTests
 
     <Fact>
     Public Sub WallPostsGetAuthorsAndEveryCopyIsMarked()
-        Dim data = Read(Of wall_post)("[{""id"":3,""from_id"":-5,""owner_id"":-5,""text"":""repost"",""copy_history"":[" &
+        Dim data = Read(Of wall_post)("[{""id"":3,""from_id"":-5,""owner_id"":-5,""date"":1500000000,""text"":""repost"",""copy_history"":[" &
                                         "{""id"":7,""from_id"":1,""owner_id"":1,""post_type"":""post""}," &
                                         "{""id"":8,""from_id"":-5,""owner_id"":-5,""post_type"":""post""}]}," &
                                       "{""id"":4,""from_id"":9,""from"":{""id"":9,""first_name"":""Анна"",""last_name"":""Б"",""photo_50"":""u9.jpg"",""type"":""profile""}}]")
@@ -42,6 +42,7 @@ Public Class ApiHelperTests
         Dim post = data.items(0)
         Assert.Equal("Клуб", post.source_name)
         Assert.Equal("g5.jpg", post.user.photo_50)
+        Assert.Equal(TimeZone.CurrentTimeZone.ToLocalTime(New DateTime(2017, 7, 14, 2, 40, 0)), Date.Parse(post.date))
         Assert.Equal({"Иван Петров", "Клуб"}, post.copy_history.Select(Function(c) c.name))
         Assert.Equal({"u1.jpg", "g5.jpg"}, post.copy_history.Select(Function(c) c.source_photo))
         Assert.True(post.copy_history.All(Function(c) c.IsCopyHistory))
@@ -73,6 +74,14 @@ Public Class ApiHelperTests
         ' Alone on top, the same photo is shown up to 600 high.
         c.attachments = c.attachments.Take(1).ToList
         Assert.Equal("p604", c.TopAttachment(0).optimized_preview)
+    End Sub
+
+    <Fact>
+    Public Sub DialogsTakeTheVerifiedMarkOfAKnownUserAndOnesWithoutAMessageAreSkipped()
+        UserManager.Add(New user With {.id = 77001, .verified = True})
+        Dim known As New dialog With {.message = New message With {.user_id = 77001}}
+        ApiHelper.ProcessingDialogs({New dialog, known})
+        Assert.True(known.verified)
     End Sub
 
     <Fact>

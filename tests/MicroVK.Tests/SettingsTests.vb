@@ -8,18 +8,13 @@ Public Class SettingsTests
     <Fact>
     Public Async Function SaveSettingsWritesAJsonFileThatLoadSettingsReads() As Task
         Dim name = "tests_" & Guid.NewGuid.ToString("N")
-        MicroVKSetting.SaveSettings(name, New Dictionary(Of String, String) From {{"theme", "dark"}}, True)
-        ' SaveSettings writes in the background: wait for the file (LoadSettingsAsync reads a file
-        ' still open for writing as empty, where LoadSettings would fail on it).
-        Dim loaded As Dictionary(Of String, String) = Nothing
-        For i = 1 To 50
-            loaded = Await MicroVKSetting.LoadSettingsAsync(Of Dictionary(Of String, String))(name, True)
-            If loaded.ContainsKey("theme") Then Exit For
-            Await Task.Delay(100)
-        Next
-        Assert.Equal("dark", loaded("theme"))
+        Await MicroVKSetting.SaveSettings(name, New Dictionary(Of String, String) From {{"theme", "dark"}}, True)
+        ' A save has closed the file when its task ends, so a second save and a read right after it
+        ' see the latest value.
+        Await MicroVKSetting.SaveSettings(name, New Dictionary(Of String, String) From {{"theme", "light"}}, True)
+        Assert.Equal("light", (Await MicroVKSetting.LoadSettingsAsync(Of Dictionary(Of String, String))(name, True))("theme"))
         Assert.True(File.Exists(Path.Combine(SettingsDir, name & ".config.json")))
-        Assert.Equal("dark", MicroVKSetting.LoadSettings(Of Dictionary(Of String, String))(name, True)("theme"))
+        Assert.Equal("light", MicroVKSetting.LoadSettings(Of Dictionary(Of String, String))(name, True)("theme"))
         File.Delete(Path.Combine(SettingsDir, name & ".config.json"))
     End Function
 

@@ -38,7 +38,7 @@ Public Class ProtocolHandler
                     ' when compact is 0.
                     flag = compact = 0
                 Case "2048"
-                    OtherApi.MyWindow1.ShowFlyout(MahApps.Metro.Controls.Position.Right, "2048/Game2048.xaml", My.Resources.Game, True, 0, False)
+                    OtherApi.MyWindow1.ShowFlyout(MahApps.Metro.Controls.Position.Right, "_2048/Game2048.xaml", My.Resources.Game, True, 0, False)
 
                     My.Settings.isButton = True
                     flag = True

@@ -2,7 +2,7 @@ Imports MicroVK.Api.Enums
 Imports MicroVK.ApiTypes
 Imports MicroVK.Managers
 Public Class ApiHelper
-    Private Shared _tempUnreadId As Integer
+    Private Shared _lastSentUnreadId As Integer
     Public Shared Sub ProcessingComments(comments As IEnumerable(Of comment), Optional profiles As IEnumerable(Of user) = Nothing, Optional groups() As group = Nothing)
         ' The dictionaries stay Nothing when the matching argument is omitted.
         Dim profiles_by_id = If(profiles Is Nothing, Nothing, profiles.ToDictionary(Function(profile) profile.id))
@@ -65,19 +65,19 @@ Public Class ApiHelper
     End Sub
 
 
-    Public Shared Sub ProcessingWallPosts(wall_posts As List(Of wall_post), Optional p() As user = Nothing, Optional g() As group = Nothing)
+    Public Shared Sub ProcessingWallPosts(wall_posts As List(Of wall_post), Optional profiles() As user = Nothing, Optional groups() As group = Nothing)
 
-        ' Starting with empty dictionaries keeps the lookups from running on Nothing when p or g
-        ' is omitted.
+        ' Starting with empty dictionaries keeps the lookups from running on Nothing when profiles
+        ' or groups is omitted.
         Dim profiles_by_id As New Dictionary(Of Integer, user)
         Dim groups_by_id As New Dictionary(Of Integer, group)
 
         ' ToDictionary throws on a duplicate id.
-        If p IsNot Nothing Then profiles_by_id = p.ToDictionary(Function(user) user.id)
-        If g IsNot Nothing Then groups_by_id = g.ToDictionary(Function(group) group.id)
+        If profiles IsNot Nothing Then profiles_by_id = profiles.ToDictionary(Function(user) user.id)
+        If groups IsNot Nothing Then groups_by_id = groups.ToDictionary(Function(group) group.id)
 
-        ' This first pass must finish before the lookups below. It overwrites entries from p and g
-        ' with the authors embedded in each post.
+        ' This first pass must finish before the lookups below. It overwrites entries from profiles and
+        ' groups with the authors embedded in each post.
         For Each item In wall_posts
             If item.from IsNot Nothing Then
                 If item.from.type = FromTypes.profile Then
@@ -100,14 +100,14 @@ Public Class ApiHelper
             End If
 
             If item.copy_history?.Length > 0 Then
-                For Each i In item.copy_history
-                    i.IsCopyHistory = True
-                    If i.source_id >= 0 Then
-                        i.source_name = profiles_by_id.GetSafeValue(i.source_id)?.full_name
-                        i.source_photo = profiles_by_id.GetSafeValue(i.source_id)?.photo_50
+                For Each copied_post In item.copy_history
+                    copied_post.IsCopyHistory = True
+                    If copied_post.source_id >= 0 Then
+                        copied_post.source_name = profiles_by_id.GetSafeValue(copied_post.source_id)?.full_name
+                        copied_post.source_photo = profiles_by_id.GetSafeValue(copied_post.source_id)?.photo_50
                     Else
-                        i.source_name = groups_by_id.GetSafeValue(Math.Abs(i.source_id))?.name
-                        i.source_photo = groups_by_id.GetSafeValue(Math.Abs(i.source_id))?.photo_50
+                        copied_post.source_name = groups_by_id.GetSafeValue(Math.Abs(copied_post.source_id))?.name
+                        copied_post.source_photo = groups_by_id.GetSafeValue(Math.Abs(copied_post.source_id))?.photo_50
                     End If
                 Next
             End If
@@ -165,17 +165,17 @@ Public Class ApiHelper
             ' Walking back from the last item, the loop stops at the first read or outgoing
             ' message. unreadId ends as the earliest message of that trailing unread run.
             For index As Integer = .items.Count - 1 To 0 Step -1
-                Dim i = .items(index)
-                If i.read_state OrElse i.out Then
+                Dim message = .items(index)
+                If message.read_state OrElse message.out Then
                     Exit For
                 End If
-                unreadId = i.id
+                unreadId = message.id
             Next
 
             ' The last id sent is shared across all dialogs, so a repeat call for the same message
             ' sends nothing.
-            If unreadId <= 0 OrElse unreadId = _tempUnreadId Then Return
-            _tempUnreadId = unreadId
+            If unreadId <= 0 OrElse unreadId = _lastSentUnreadId Then Return
+            _lastSentUnreadId = unreadId
             MicroVK.Api.Messages.MarkAsRead(GetPeerId(userId, chatId), "", unreadId.ToString())
 
         End With
@@ -258,8 +258,8 @@ Public Class ApiHelper
                               Return Not UserManager.ContainsGroup(message.user_id) AndAlso result.groups?.Any(Function(group) group.id = Math.Abs(message.user_id)) = False
                           End If
                       End Function).ToList
-            Dim fwd_reply = ""
-            If fwd_messages.Any Then fwd_reply = String.Join(",", fwd_messages.Select(Function(message) message.user_id.ToString))
+            Dim author_ids = ""
+            If fwd_messages.Any Then author_ids = String.Join(",", fwd_messages.Select(Function(message) message.user_id.ToString))
 
             Dim comments_from = attachments.Where(
                 Function(attachment)
@@ -275,15 +275,15 @@ Public Class ApiHelper
                 End Function).Select(Function(attachment) attachment.wall_reply).ToList
 
             If comments_from.Any Then
-                If fwd_reply.Length > 0 Then fwd_reply &= ","
-                fwd_reply &= String.Join(",", comments_from.Select(Function(x) x.from_id))
+                If author_ids.Length > 0 Then author_ids &= ","
+                author_ids &= String.Join(",", comments_from.Select(Function(x) x.from_id))
                 ' Only wall replies whose author is unknown are marked compact.
                 comments_from.ForEach(Sub(x) x.isCompact = True)
             End If
 
             ' A String is an IEnumerable(Of Char), so Any is True for any non-empty id list.
-            If fwd_reply.Any Then
-                Dim result_user = Await Api.Users.Get(fwd_reply, "photo_50")
+            If author_ids.Any Then
+                Dim result_user = Await Api.Users.Get(author_ids, "photo_50")
                 If result_user IsNot Nothing Then
                     UserManager.AddRange(result_user)
 
@@ -298,14 +298,14 @@ Public Class ApiHelper
         End If
 
 
-        Dim wall_post = attachments.Where(Function(attachment) attachment.wall IsNot Nothing).Select(Function(attachment) attachment.wall).ToList
-        If wall_post.Any Then
-            For Each x In wall_post
-                x.IsMessage = True
+        Dim wall_posts = attachments.Where(Function(attachment) attachment.wall IsNot Nothing).Select(Function(attachment) attachment.wall).ToList
+        If wall_posts.Any Then
+            For Each post In wall_posts
+                post.IsMessage = True
             Next
             ' No profile or group arrays are passed, so names come only from each post's embedded
             ' from.
-            ApiHelper.ProcessingWallPosts(wall_post, Nothing, Nothing)
+            ApiHelper.ProcessingWallPosts(wall_posts, Nothing, Nothing)
         End If
     End Function
 End Class

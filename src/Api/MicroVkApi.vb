@@ -33,7 +33,6 @@ Namespace Api
         ''' {{"count","10"},{"","a=1&amp;b=2"}} gives "count=10&amp;a=1&amp;b=2&amp;".
         ''' </summary>
         Public Shared Async Function GetResponse(Of T)(method As String, Optional args As String(,) = Nothing, Optional useServiceToken As Boolean = False) As Task(Of T)
-            Dim result As T
             Dim parameters As String = ""
             If args IsNot Nothing Then
                 For i = 0 To args.GetLength(0) - 1
@@ -47,20 +46,19 @@ Namespace Api
                 Next
             End If
 
-            result = Await VkPost(Of T)(method, parameters, "", useServiceToken)
-            Return result
+            Return Await VkPost(Of T)(method, parameters, "", useServiceToken)
         End Function
 
         Public Shared Async Function VkPost(Of T)(method As String, Optional parameters As String = "", Optional customToken As String = "", Optional useServiceToken As Boolean = False) As Task(Of T)
             Dim result As VKResponse(Of T)
-            Dim res As String
+            Dim responseText As String
             Dim post As String
 
 ' The captcha branch jumps back here, so a retry builds a new client and re-reads the token.
 SendRequest:
-            Using w As New WebClient()
-                w.Encoding = Encoding.UTF8
-                w.Headers.Add(System.Net.HttpRequestHeader.ContentType, "application/x-www-form-urlencoded")
+            Using client As New WebClient()
+                client.Encoding = Encoding.UTF8
+                client.Headers.Add(System.Net.HttpRequestHeader.ContentType, "application/x-www-form-urlencoded")
 
                 ' The token is loaded lazily from settings the first time it is needed.
                 If AccessToken.Length = 0 Then
@@ -88,17 +86,17 @@ SendRequest:
 
                 ' With parameters "count=10&", Lang "en" and token "abc", this gives
                 ' "count=10&&lang=en&v=5.70&access_token=abc".
-                post = String.Format("{0}&lang={1}&v={2}&access_token={3}", parameters, Lang, "5.70", token)
+                post = String.Format("{0}&lang={1}&v={2}&access_token={3}", parameters, Lang, MicroVKConst.ApiVersion, token)
 
                 Try
-                    res = Await w.UploadStringTaskAsync(url, post)
+                    responseText = Await client.UploadStringTaskAsync(url, post)
                 Catch ex As Exception
                     NetworkManager.AddError(ex)
                     Return Nothing
                 End Try
             End Using
 
-            result = Await MyJsonConvert.DeserializeObjectAsync(Of VKResponse(Of T))(res)
+            result = Await MyJsonConvert.DeserializeObjectAsync(Of VKResponse(Of T))(responseText)
 
             If result.error IsNot Nothing Then '--------------- Проверяем на наличие ошибки ---------------
                 MetricaManager.ReportError("VKAPIError - " & method, New Exception(result.error.ToJson))

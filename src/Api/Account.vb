@@ -24,8 +24,7 @@ Class Account
         IsSetOffline = True
         ' Records when offline was requested.
         SetOfflineTime = Now
-        Dim result As Boolean = FromVKBool(Await MicroVkApi.GetResponse(Of Integer)("account.setOffline", Nothing))
-        Return result
+        Return FromVKBool(Await MicroVkApi.GetResponse(Of Integer)("account.setOffline", Nothing))
     End Function
 End Class
 End Namespace

@@ -47,19 +47,19 @@ Friend Class Likes
         If likes Is Nothing Then Return
 
         If likes.user_likes Then
-            Dim o = Await Delete(type, owner_id, item_id)
+            Dim result = Await Delete(type, owner_id, item_id)
             ' Any answer means the like is gone, also when the count drops to 0.
-            If o IsNot Nothing Then
+            If result IsNot Nothing Then
                 likes.user_likes = False
-                likes.count = o.likes
+                likes.count = result.likes
             End If
         Else
-            Dim o = Await Add(type, owner_id, item_id)
+            Dim result = Await Add(type, owner_id, item_id)
             ' likes changes only when the server returns a positive count; otherwise it keeps its
             ' previous state.
-            If o IsNot Nothing AndAlso o.likes > 0 Then
+            If result IsNot Nothing AndAlso result.likes > 0 Then
                 likes.user_likes = True
-                likes.count = o.likes
+                likes.count = result.likes
             End If
         End If
     End Sub

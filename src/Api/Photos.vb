@@ -21,9 +21,9 @@ Namespace Api
         ''' Expects server, photo and hash exactly as returned by the upload to the
         ''' GetWallUploadServer address.
         ''' </summary>
-        Shared Async Function SaveWallPhoto(a As ResponseUploadServer, group_id As String) As Task(Of photo())
+        Shared Async Function SaveWallPhoto(upload As ResponseUploadServer, group_id As String) As Task(Of photo())
             Dim response As photo()
-            response = Await MicroVkApi.GetResponse(Of photo())("photos.saveWallPhoto", {{"server", a.server}, {"photo", a.photo}, {"hash", a.hash}, {"group_id", group_id}}, False)
+            response = Await MicroVkApi.GetResponse(Of photo())("photos.saveWallPhoto", {{"server", upload.server}, {"photo", upload.photo}, {"hash", upload.hash}, {"group_id", group_id}}, False)
             Return response
         End Function
 
@@ -42,9 +42,9 @@ Namespace Api
         ''' <summary>
         ''' Same save step as SaveWallPhoto, for an upload to the GetMessagesUploadServer address.
         ''' </summary>
-        Shared Async Function SaveMessagesPhoto(a As ResponseUploadServer) As Task(Of photo())
+        Shared Async Function SaveMessagesPhoto(upload As ResponseUploadServer) As Task(Of photo())
             Dim response As photo()
-            response = Await MicroVkApi.GetResponse(Of photo())("photos.saveMessagesPhoto", {{"server", a.server}, {"photo", a.photo}, {"hash", a.hash}}, False)
+            response = Await MicroVkApi.GetResponse(Of photo())("photos.saveMessagesPhoto", {{"server", upload.server}, {"photo", upload.photo}, {"hash", upload.hash}}, False)
             Return response
         End Function
 

@@ -47,13 +47,13 @@ Class Wall
         ' its dictionary Nothing, so source_name becomes Nothing.
         Dim profilesDict = data.profiles?.ToDictionary(Function(profile) profile.id)
         Dim groupsDict = data.groups?.ToDictionary(Function(group) group.id)
-        For Each im In data?.items
+        For Each wallPost In data?.items
             ' A positive from_id is a user. Otherwise the author is a group stored under the
             ' negated id, so from_id -15 is looked up as group 15.
-            If im.from_id > 0 Then
-                im.source_name = profilesDict?.GetSafeValue(im.from_id)?.full_name
+            If wallPost.from_id > 0 Then
+                wallPost.source_name = profilesDict?.GetSafeValue(wallPost.from_id)?.full_name
             Else
-                im.source_name = groupsDict?.GetSafeValue(-im.from_id)?.name
+                wallPost.source_name = groupsDict?.GetSafeValue(-wallPost.from_id)?.name
             End If
         Next
         Return data?.items

@@ -50,16 +50,16 @@ Public Class ApiTests
         Init()
         ' The method must contain a dot; "messages.get" is saved as ApiCache\messages\get.json,
         ' and a name without a dot throws.
-        Dim ss = method.Split("."c)
-        Dim dir As String = ss(0)
-        Dim name = ss(1) & ".json"
+        Dim parts = method.Split("."c)
+        Dim dir As String = parts(0)
+        Dim name = parts(1) & ".json"
         Dim dirPath = Path.Combine(cachePath, dir)
         If Not Directory.Exists(dirPath) Then Directory.CreateDirectory(dirPath)
         Dim cacheResponse As New CacheResponse(Of T)(vkResponse, method, postString)
-        Dim deserializeObjectAsync As String = Await MyJsonConvert.SerializeObjectAsync(cacheResponse)
+        Dim json As String = Await MyJsonConvert.SerializeObjectAsync(cacheResponse)
         ' Each call overwrites the file for that method, whatever postString holds, so only the
         ' latest response is kept.
-        Await WriteTextAsync(Path.Combine(dirPath, name), deserializeObjectAsync)
+        Await WriteTextAsync(Path.Combine(dirPath, name), json)
     End Function
 
     Async Shared Function WriteTextAsync(filePath As String, text As String) As Task
@@ -82,7 +82,6 @@ Public Class ApiTests
     Async Shared Function LoadLongPollUpdatesAsync() As Task(Of String)
         Init()
         ' Always reads the single file LongPoolTest\1_updates.json, and throws if it is missing.
-        Dim text As String = Await LoadTextAsync(Path.Combine(Path.Combine(cachePath, "LongPoolTest"), 1 & "_updates.json"))
-        Return text
+        Return Await LoadTextAsync(Path.Combine(Path.Combine(cachePath, "LongPoolTest"), 1 & "_updates.json"))
     End Function
 End Class

@@ -130,7 +130,7 @@ Public Class AttachmentHelper
     ''' Returns an empty string when this instance is not a photo.
     ''' </summary>
     Public Function UpdatePhotoFromSize(ByVal avariableSize As System.Windows.Size) As String
-        Dim uploadUri As String = ""
+        Dim photoUrl As String = ""
         Dim photo = TryCast(Me, photo)
         If photo IsNot Nothing Then
             Dim maxSize As Double = Math.Max(avariableSize.Width, avariableSize.Height)
@@ -140,48 +140,48 @@ Public Class AttachmentHelper
             ' Each tier is taken only when its URL is present. Otherwise the next larger tier is
             ' tried, so maxSize 50 with no photo_75 falls to photo_130.
             If maxSize <= 75.0 AndAlso (Not photo.photo_75.IsNullOrEmpty()) Then
-                uploadUri = photo.photo_75
+                photoUrl = photo.photo_75
             ElseIf maxSize <= 130.0 AndAlso Not photo.photo_130.IsNullOrEmpty Then
-                uploadUri = photo.photo_130
+                photoUrl = photo.photo_130
             ElseIf maxSize <= 604.0 AndAlso Not photo.photo_604.IsNullOrEmpty Then
-                uploadUri = photo.photo_604
+                photoUrl = photo.photo_604
             ElseIf maxSize <= 807.0 AndAlso Not photo.photo_807.IsNullOrEmpty Then
-                uploadUri = photo.photo_807
+                photoUrl = photo.photo_807
             ElseIf maxSize <= 1280.0 AndAlso Not photo.photo_1280.IsNullOrEmpty Then
-                uploadUri = photo.photo_1280
+                photoUrl = photo.photo_1280
             ElseIf maxSize <= 2560.0 AndAlso Not photo.photo_2560.IsNullOrEmpty Then
-                uploadUri = photo.photo_2560
+                photoUrl = photo.photo_2560
             Else
                 ' Reached when maxSize exceeds 2560 or no fitting tier has a URL. The largest
                 ' available URL is used instead.
-                uploadUri = GetPhotoMaxSize()
+                photoUrl = GetPhotoMaxSize()
             End If
         End If
-        Return uploadUri
+        Return photoUrl
     End Function
     ''' <summary>
     ''' Picks the largest non-empty size URL, from 2560 down to 75. Returns an empty string when
     ''' none is set or this instance is not a photo.
     ''' </summary>
     Public Function GetPhotoMaxSize() As String
-        Dim uploadUri As String = ""
+        Dim photoUrl As String = ""
         Dim photo = TryCast(Me, photo)
         If photo IsNot Nothing Then
             If Not photo.photo_2560.IsNullOrEmpty Then
-                uploadUri = photo.photo_2560
+                photoUrl = photo.photo_2560
             ElseIf Not photo.photo_1280.IsNullOrEmpty Then
-                uploadUri = photo.photo_1280
+                photoUrl = photo.photo_1280
             ElseIf Not photo.photo_807.IsNullOrEmpty Then
-                uploadUri = photo.photo_807
+                photoUrl = photo.photo_807
             ElseIf Not photo.photo_604.IsNullOrEmpty Then
-                uploadUri = photo.photo_604
+                photoUrl = photo.photo_604
             ElseIf Not photo.photo_130.IsNullOrEmpty Then
-                uploadUri = photo.photo_130
+                photoUrl = photo.photo_130
             ElseIf Not photo.photo_75.IsNullOrEmpty() Then
-                uploadUri = photo.photo_75
+                photoUrl = photo.photo_75
             End If
         End If
-        Return uploadUri
+        Return photoUrl
     End Function
 End Class
 
@@ -286,8 +286,8 @@ Friend Class LongPoolServerUpdates
             ' infos is rebuilt on every assignment, with one ServerUpdate per element of the raw
             ' updates array, in the same order. It stays Nothing until updates is first set.
             infos = New List(Of ServerUpdate)
-            For Each itr As JToken In value
-                infos.Add(New ServerUpdate(itr))
+            For Each update As JToken In value
+                infos.Add(New ServerUpdate(update))
             Next
             _updates1 = value
         End Set

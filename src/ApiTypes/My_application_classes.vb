@@ -20,7 +20,7 @@ Public Class SearchHints
     Public Property group As group
 
     ''' <summary>
-    ''' Sign rule: profiles and types 0 and chat give the stored id as is, while groups and other
+    ''' Sign rule: profiles and the types profile and chat give the stored id as is, while groups and other
     ''' types give it negated. For example, group 42 gives -42. The setter stores the raw value, so
     ''' reading back may not return what was written.
     ''' </summary>
@@ -31,7 +31,7 @@ Public Class SearchHints
                 Return profile.id
             ElseIf group IsNot Nothing Then
                 Return -group.id
-            ElseIf type = 0 OrElse type = FromTypes.chat Then
+            ElseIf type = FromTypes.profile OrElse type = FromTypes.chat Then
                 Return _id1
             Else
                 Return -_id1
@@ -48,7 +48,7 @@ Public Class SearchHints
     Public Property last_name As String
 
     ''' <summary>
-    ''' The setter only fills the fallback branch. When profile, group or type 0 or chat applies,
+    ''' The setter only fills the fallback branch. When profile, group or type profile or chat applies,
     ''' the written value is not returned.
     ''' </summary>
     Public Property name As String
@@ -57,8 +57,8 @@ Public Class SearchHints
                 Return profile.full_name
             ElseIf group IsNot Nothing Then
                 Return group.name
-            ElseIf type = 0 Then
-                ' For type 0 the name is built from first_name and last_name, so a missing part
+            ElseIf type = FromTypes.profile Then
+                ' For type profile the name is built from first_name and last_name, so a missing part
                 ' leaves a leading or trailing space.
                 Return first_name & " " & last_name
             ElseIf type = FromTypes.chat Then
@@ -112,7 +112,7 @@ Public Class SearchHints
                 Return description
             ElseIf group IsNot Nothing Then
                 Return description
-            ElseIf type = 0 Then
+            ElseIf type = FromTypes.profile Then
                 Return screen_name
             ElseIf type = FromTypes.chat Then
                 Return My.Resources.chat_users & " (" & users.Length & ")"

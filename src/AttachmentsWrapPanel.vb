@@ -17,7 +17,7 @@ Public Class AttachmentsWrapPanel
         ' A zero width would make every item overflow, so 400 is used as the row width.
         If constraint.Width = 0 Then constraint.Width = 400
 
-        Dim xx As Double = 0
+        Dim rowWidth As Double = 0
         Dim start As Integer = 0
         Dim height As Double = 0
 
@@ -45,41 +45,41 @@ Public Class AttachmentsWrapPanel
             For i = 0 To attcahments.Count - 1
                 Dim _size = New Size(attcahments(i).Width, attcahments(i).Height).LimitHeight(130, True)
 
-                If xx = 0 Then start = i
+                If rowWidth = 0 Then start = i
                 sizes(i) = _size
                 ' Overflow closes the row start..i, and all of its items are resized to the single
                 ' height maxSize.Height.
-                If xx + _size.Width > constraint.Width Then
+                If rowWidth + _size.Width > constraint.Width Then
                     flagIsNewLine = True
 
                     Dim maxSize As Size
-                    If xx = 0 Then
+                    If rowWidth = 0 Then
                         maxSize = New Size(_size.Width, 130).LimitWidth(constraint.Width, True)
                     Else
-                        maxSize = New Size(xx + _size.Width, 130).LimitWidth(constraint.Width, True)
+                        maxSize = New Size(rowWidth + _size.Width, 130).LimitWidth(constraint.Width, True)
                     End If
 
-                    Dim xxx As Double = 0
+                    Dim resizedRowWidth As Double = 0
                     For j = start To i
                         ' The row's first item was counted in the total height before this resize.
                         If j = start AndAlso j < i Then height -= sizes(j).Height
                         sizes(j) = New Size(attcahments(j).Width, attcahments(j).Height).LimitHeight(maxSize.Height, True)
                         If j = start AndAlso j < i Then height += sizes(j).Height
-                        xxx += sizes(j).Width
+                        resizedRowWidth += sizes(j).Width
                         If j = i Then
-                            If xxx = constraint.Width Then
+                            If resizedRowWidth = constraint.Width Then
 
                             Else
                                 ' Last item takes the leftover width, e.g. panel 400 with earlier
                                 ' items totalling 250 gives it 150.
-                                sizes(j).Width = constraint.Width - (xxx - sizes(j).Width)
+                                sizes(j).Width = constraint.Width - (resizedRowWidth - sizes(j).Width)
                             End If
                         End If
-                        ' Resetting xx makes the next item open a new row.
-                        xx = 0
+                        ' Resetting rowWidth makes the next item open a new row.
+                        rowWidth = 0
                     Next
                 Else
-                    xx += _size.Width
+                    rowWidth += _size.Width
                 End If
 
                 ' Total height starts with the first row.
@@ -135,7 +135,7 @@ Public Class AttachmentsWrapPanel
     Protected Overrides Function ArrangeOverride(finalSize As Size) As Size
         Dim cx As Double = 0
         Dim cy As Double = 0
-        Dim mrh As Double = 0
+        Dim arrangedHeight As Double = 0
         For i As Integer = 0 To Me.InternalChildren.Count - 1
             Dim element As UIElement = Me.InternalChildren(i)
             ' The 5 pixel tolerance keeps a row whose widths were computed to fill the width
@@ -152,11 +152,11 @@ Public Class AttachmentsWrapPanel
             End If
             element.Arrange(New Rect(cx, cy, element.DesiredSize.Width, element.DesiredSize.Height))
             cx += element.DesiredSize.Width
-            mrh = cy + element.DesiredSize.Height
+            arrangedHeight = cy + element.DesiredSize.Height
         Next
 
         ' The rows fill the arranged width; height reaches the bottom of the last child.
-        Return New Size(finalSize.Width, mrh)
+        Return New Size(finalSize.Width, arrangedHeight)
     End Function
 
 End Class

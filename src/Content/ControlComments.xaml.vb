@@ -86,19 +86,19 @@ Partial Public Class ControlComments
         Me.isLoading = True
         Me.LoadingProgressBar.IsIndeterminate = True
         Dim commentBuffer As ObjectModel.ObservableCollection(Of ApiTypes.comment) = Nothing
+        Dim startCommentId As Integer = 0
         Dim offset As Integer = 0
-        Dim startProm As Integer = 0
 
         Select Case Me.type
             Case NewsTypes.post
-                ' With no comments yet, offset and startProm stay 0; afterwards the last loaded id
-                ' is passed with startProm 1.
+                ' With no comments yet, startCommentId and offset stay 0; afterwards the last loaded
+                ' id is passed as startCommentId with offset 1.
                 Dim lastid = Me._commentsCollection?.LastOrDefault?.id
                 If lastid.HasValue Then
-                    offset = lastid.Value
-                    startProm = 1
+                    startCommentId = lastid.Value
+                    offset = 1
                 End If
-                Dim comments = Await Wall.GetComments(owner_id, post_id, startProm, offset, 50)
+                Dim comments = Await Wall.GetComments(owner_id, post_id, offset, startCommentId, 50)
                 commentBuffer = comments.ToObservableCollection
             Case NewsTypes.photo
                 ' The next page starts after the comments already shown.

@@ -76,10 +76,10 @@ Public Class wall_post
     End Property
     Public Property [date] As String
         Get
-            Dim dt1 = New DateTime(1970, 1, 1, 0, 0, 0)
-            dt1 = dt1.AddSeconds(CInt(_date1))
-            dt1 = System.TimeZone.CurrentTimeZone.ToLocalTime(dt1)
-            Return dt1.ToString
+            Dim postDate = New DateTime(1970, 1, 1, 0, 0, 0)
+            postDate = postDate.AddSeconds(CInt(_date1))
+            postDate = System.TimeZone.CurrentTimeZone.ToLocalTime(postDate)
+            Return postDate.ToString
         End Get
         Set(ByVal value As String)
             _date1 = value

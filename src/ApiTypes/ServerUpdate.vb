@@ -61,15 +61,15 @@ Public Class ServerUpdate
                     fwd = _raw(6)("fwd")
                     ' In a chat the sender is not in the peer id but in the extra field "from".
                     If chat_id > 0 Then user_id = MyExtension.ToInt(_raw(6)("from"))
-                    For Each ej As JProperty In _raw(6).Children
-                        If ej.Name Like "attach*_type" Then
+                    For Each extraField As JProperty In _raw(6).Children
+                        If extraField.Name Like "attach*_type" Then
                             ' "attach2_type" gives "2", and the matching payload is then read from
                             ' "attach2".
-                            Dim thisnum = ej.Name.Replace("attach", "").Replace("_type", "")
-                            attachments.Add(New LPAtachment(ej.Value.ToString, _raw(6)("attach" & thisnum).ToString))
-                        ElseIf ej.Name.StartsWith("fwd_count", StringComparison.Ordinal) Then
+                            Dim thisnum = extraField.Name.Replace("attach", "").Replace("_type", "")
+                            attachments.Add(New LPAtachment(extraField.Value.ToString, _raw(6)("attach" & thisnum).ToString))
+                        ElseIf extraField.Name.StartsWith("fwd_count", StringComparison.Ordinal) Then
                             fwd_count = MyExtension.ToInt(_raw(6)("fwd_count"))
-                        ElseIf ej.Name = "source_act" Then
+                        ElseIf extraField.Name = "source_act" Then
                             ' An unknown action name leaves source_act at its zero value.
                             [Enum].TryParse(_raw(6)("source_act").ToString, source_act)
                         End If

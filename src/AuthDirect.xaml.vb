@@ -79,13 +79,13 @@ Public NotInheritable Class AuthDirect
 
         If res IsNot Nothing AndAlso res.StatusCode = HttpStatusCode.Unauthorized Then
             Dim reader As New StreamReader(res.GetResponseStream())
-            Dim js = Await reader.ReadToEndAsync()
-            Dim obj = JObject.Parse(js)
+            Dim errorJson = Await reader.ReadToEndAsync()
+            Dim errorAnswer = JObject.Parse(errorJson)
 
             ' Only need_validation with "[2]" in its description opens the check window. Other 401
             ' answers keep just the error already shown.
-            If obj("error") IsNot Nothing AndAlso obj("error").ToString = "need_validation" AndAlso obj("error_description") IsNot Nothing AndAlso obj("error_description").ToString.Contains("[2]") Then
-                Dim redirectUri = obj("redirect_uri").ToString
+            If errorAnswer("error") IsNot Nothing AndAlso errorAnswer("error").ToString = "need_validation" AndAlso errorAnswer("error_description") IsNot Nothing AndAlso errorAnswer("error_description").ToString.Contains("[2]") Then
+                Dim redirectUri = errorAnswer("redirect_uri").ToString
                 _authValidation = New AuthValidation(redirectUri)
                 ' The handler is attached before ShowDialog, because ShowDialog blocks until the
                 ' window closes.

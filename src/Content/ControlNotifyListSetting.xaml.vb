@@ -87,12 +87,12 @@ Public NotInheritable Class ControlNotifyListSetting
         If FriendSelectControl1.SelectedUser Is Nothing Then Exit Sub
         ' Key format: a user's id as is, a chat's id prefixed with "c". For example, user 123
         ' gives "123" and chat 5 gives "c5".
-        Dim server2 As String = If(FriendSelectControl1.SelectedUser.chat_id <= 0, FriendSelectControl1.SelectedUser.id.ToString(), "c" & FriendSelectControl1.SelectedUser.chat_id)
-        Dim set2 = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Id = server2).FirstOrDefaultAsync()
+        Dim noticeKey As String = If(FriendSelectControl1.SelectedUser.chat_id <= 0, FriendSelectControl1.SelectedUser.id.ToString(), "c" & FriendSelectControl1.SelectedUser.chat_id)
+        Dim noticeSetting = Await MicroVKDB.Client.Table(Of NoticeSettings)().Where(Function(s) s.Id = noticeKey).FirstOrDefaultAsync()
 
         ' Only unticking with an existing entry deletes anything; ticking stores nothing here.
-        If Not FriendSelectControl1.SelectedUser.IsSelected AndAlso set2 IsNot Nothing Then
-            Await MicroVKDB.Client.DeleteAsync(set2)
+        If Not FriendSelectControl1.SelectedUser.IsSelected AndAlso noticeSetting IsNot Nothing Then
+            Await MicroVKDB.Client.DeleteAsync(noticeSetting)
         End If
 
     End Sub

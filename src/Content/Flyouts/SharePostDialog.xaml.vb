@@ -23,22 +23,22 @@ Public NotInheritable Class SharePostDialog
     End Sub
 
     Private Async Sub ShareButton_OnClick(sender As Object, e As RoutedEventArgs)
-        Dim wret As Wall.WallPostResponse = Nothing
+        Dim repostResponse As Wall.WallPostResponse = Nothing
         If FriendsAndSubscribersRadioButton.IsChecked = True Then
-            wret = Await Wall.Repost(repost_object, SendControl1.GetText(False), "")
+            repostResponse = Await Wall.Repost(repost_object, SendControl1.GetText(False), "")
         ElseIf SubscribersCommunityRadioButton.IsChecked = True Then
             ' With no group selected the group id passed is Nothing.
-            wret = Await Wall.Repost(repost_object, SendControl1.GetText(False), (TryCast(GroupSelectControl1.GroupsComboBox.SelectedItem, ApiTypes.group)?.id.ToString()))
+            repostResponse = Await Wall.Repost(repost_object, SendControl1.GetText(False), (TryCast(GroupSelectControl1.GroupsComboBox.SelectedItem, ApiTypes.group)?.id.ToString()))
         ElseIf SendAPrivateMessageRadioButton.IsChecked = True Then
             Dim Users As String = String.Join(",", FriendSelectControl1.FriendDictionary.Select(Function(pair) pair.Value.id.ToString()))
-            Dim mret As Integer = Await Api.Messages.Send("", SendControl1.GetText(False), repost_object, "", Users, "")
+            Await Api.Messages.Send("", SendControl1.GetText(False), repost_object, "", Users, "")
         End If
-        ' wret stays Nothing on the private-message path, so a Nothing result counts as false and
-        ' only a successful wall repost updates the counters.
-        If (wret?.success = 1) Then
-            wall_post1.reposts.count = wret?.reposts_count
+        ' repostResponse stays Nothing on the private-message path, so a Nothing result counts as
+        ' false and only a successful wall repost updates the counters.
+        If (repostResponse?.success = 1) Then
+            wall_post1.reposts.count = repostResponse?.reposts_count
             wall_post1.reposts.user_reposted = True
-            wall_post1.likes.count = wret?.likes_count
+            wall_post1.likes.count = repostResponse?.likes_count
         End If
         ' Closes the panel on every outcome, including a failed repost.
         OtherApi.MyWindow1.Flyout1.IsOpen = False

@@ -83,13 +83,13 @@ Partial Public Class ControlAudio
                 IsLockScroll = True
                 Select Case MyFragment
                     Case "my"
-                        For Each ionv As ApiTypes.audio In (Await Api.Audio.Get(MusicList1.Count.ToString)).items
-                            MusicList1.Add(ionv)
+                        For Each track As ApiTypes.audio In (Await Api.Audio.Get(MusicList1.Count.ToString)).items
+                            MusicList1.Add(track)
                         Next
 
                     Case "recommendations"
-                        For Each ionv As ApiTypes.audio In (Await Api.Audio.GetRecommendations(MusicList1.Count.ToString)).items
-                            MusicList1.Add(ionv)
+                        For Each track As ApiTypes.audio In (Await Api.Audio.GetRecommendations(MusicList1.Count.ToString)).items
+                            MusicList1.Add(track)
                         Next
                     ' The play queue is never paged.
                     Case "playlist"
@@ -98,14 +98,14 @@ Partial Public Class ControlAudio
                         Select Case Mid(MyFragment, 1, 5)
                             Case "searc"
                                 Dim q As String = Split(Me.MyFragment, "q=")(1)
-                                For Each ionv As ApiTypes.audio In (Await Api.Audio.Search(q, MusicList1.Count.ToString)).items
-                                    MusicList1.Add(ionv)
+                                For Each track As ApiTypes.audio In (Await Api.Audio.Search(q, MusicList1.Count.ToString)).items
+                                    MusicList1.Add(track)
                                 Next
                             Case "popul"
-                                Dim ot1q As String = Split(Me.MyFragment, "q=")(1).Split("#"c)(0)
-                                Dim ot2q = Me.MyFragment.Split("#"c)(1)
-                                For Each ionv As ApiTypes.audio In Await Api.Audio.GetPopular(ot1q, ot2q, MusicList1.Count.ToString)
-                                    MusicList1.Add(ionv)
+                                Dim genreId As String = Split(Me.MyFragment, "q=")(1).Split("#"c)(0)
+                                Dim onlyEng = Me.MyFragment.Split("#"c)(1)
+                                For Each track As ApiTypes.audio In Await Api.Audio.GetPopular(genreId, onlyEng, MusicList1.Count.ToString)
+                                    MusicList1.Add(track)
                                 Next
                         End Select
 

@@ -44,16 +44,16 @@ Partial Public Class ControlDialog
         ' a community's dialog is keyed by its negative id.
         Dim key As String = MessagesManager.GetKey(user_id, chat)
         If Not MessagesManager.ContainsKey(key) Then
-            Dim vvd As vk_list = Await MessagesManager.GetHistory(Me.Fragment)
-            If vvd Is Nothing Then Return
+            Dim history As vk_list = Await MessagesManager.GetHistory(Me.Fragment)
+            If history Is Nothing Then Return
             ' Inserting at index 0 reverses the received order, so the newest message is last.
             Dim items As New ObjectModel.ObservableCollection(Of message)
-            For Each ion As message In vvd.items
-                items.Insert(0, ion)
+            For Each msg As message In history.items
+                items.Insert(0, msg)
             Next
-            vvd.items = items
+            history.items = items
             ' A second load of the same tab may have finished during the await.
-            If Not MessagesManager.ContainsKey(key) Then MessagesManager.AddDialog(vvd, user_id, chat)
+            If Not MessagesManager.ContainsKey(key) Then MessagesManager.AddDialog(history, user_id, chat)
         End If
         If _dialog IsNot Nothing Then RemoveHandler _dialog.PropertyChanged, AddressOf Dialog_PropertyChanged
         _dialog = MessagesManager.GetDialogForKey(key)
@@ -121,16 +121,15 @@ Partial Public Class ControlDialog
             ' A nonzero count means item 0 exists. Its id anchors the request for older
             ' messages.
             If items IsNot Nothing AndAlso items.Count Then
-                Dim bv As vk_list = Await MessagesManager.GetHistory(Me.Tag.ToString, items.Item(0).id.ToString)
-                Dim vvd As vk_list = bv
-                If vvd Is Nothing Then Return
+                Dim history As vk_list = Await MessagesManager.GetHistory(Me.Tag.ToString, items.Item(0).id.ToString)
+                If history Is Nothing Then Return
 
                 ' The first returned item is the anchor itself, so it is skipped. Only the rest are
                 ' inserted.
-                Dim ion1 As IEnumerable(Of message) = vvd.items.Skip(1)
-                dialog.unread = vvd.unread
-                For Each ion As message In ion1
-                    items.Insert(0, ion)
+                Dim olderMessages As IEnumerable(Of message) = history.items.Skip(1)
+                dialog.unread = history.unread
+                For Each msg As message In olderMessages
+                    items.Insert(0, msg)
                 Next
                 ' Index 19 is a fixed offset. If 19 messages were inserted, it is the message
                 ' that was previously at the top.

@@ -49,8 +49,8 @@ Public Class GrowNotificationContent
     End Sub
 
     Private Sub ShowUserListNotifySettings_OnClick(sender As Object, e As RoutedEventArgs)
-        Dim oc As New Command.ShowWindowCommand
-        oc.Execute(Nothing)
+        Dim showWindow As New Command.ShowWindowCommand
+        showWindow.Execute(Nothing)
         OtherApi.MyWindow1.ContentSource = New Uri("Content/ControlNotifyListSetting.xaml", System.UriKind.RelativeOrAbsolute)
     End Sub
 
@@ -214,12 +214,12 @@ Public Class GrowNotificationContent
     Private Async Sub ContextMenu_OnOpened(sender As Object, e As RoutedEventArgs)
         Dim Notification = TryCast(sender, ContextMenu).Tag
 
-        Dim wewe = TryCast(Notification, WPFGrowlNotification.GrowlNotification)
-        Dim index = wewe.SettingsKey
-        Dim wewe1 = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = index).FirstOrDefaultAsync
-        If wewe1 IsNot Nothing Then
-            TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = (wewe1.Favorite AndAlso Array.IndexOf(wewe1.ActiveNotifications, wewe.Type) >= 0)
-            TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = (wewe1.Ignore AndAlso Array.IndexOf(wewe1.NotActiveNotifications, wewe.Type) >= 0)
+        Dim growl = TryCast(Notification, WPFGrowlNotification.GrowlNotification)
+        Dim index = growl.SettingsKey
+        Dim savedSettings = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = index).FirstOrDefaultAsync
+        If savedSettings IsNot Nothing Then
+            TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = (savedSettings.Favorite AndAlso Array.IndexOf(savedSettings.ActiveNotifications, growl.Type) >= 0)
+            TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = (savedSettings.Ignore AndAlso Array.IndexOf(savedSettings.NotActiveNotifications, growl.Type) >= 0)
         Else
             TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = False
             TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = False
@@ -232,15 +232,15 @@ Public Class GrowNotificationContent
     ''' by SettingsKey, as ShowNotify reads them; the name stored is the sender's.
     ''' </summary>
     Private Shared Async Sub UpdateList(sender As Object, isFavorite As Boolean)
-        Dim tsf = TryCast(sender, MenuItem)
-        Dim Notification = TryCast(TryCast(tsf.Parent, ContextMenu).Tag, WPFGrowlNotification.GrowlNotification)
+        Dim menuItem = TryCast(sender, MenuItem)
+        Dim Notification = TryCast(TryCast(menuItem.Parent, ContextMenu).Tag, WPFGrowlNotification.GrowlNotification)
         Dim index = Notification.SettingsKey
 
         Dim findNotice = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = index).FirstOrDefaultAsync
         ' If no row existed, the record is inserted instead of updated.
-        Dim oldappnot = findNotice
+        Dim existingNotice = findNotice
         If findNotice Is Nothing Then findNotice = New NoticeSettings()
-        If tsf.IsChecked Then
+        If menuItem.IsChecked Then
             If isFavorite Then
                 If findNotice.ActiveNotifications Is Nothing Then
                     findNotice.ActiveNotifications = {Notification.Type}
@@ -297,7 +297,7 @@ Public Class GrowNotificationContent
             findNotice.first_name = user.first_name
             findNotice.last_name = user.last_name
             findNotice.photo = user.photo
-            If oldappnot IsNot Nothing Then
+            If existingNotice IsNot Nothing Then
                 Await MicroVKDB.Client.UpdateAsync(findNotice)
             Else
                 Await MicroVKDB.Client.InsertAsync(findNotice)

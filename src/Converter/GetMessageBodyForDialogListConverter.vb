@@ -9,11 +9,11 @@ Class GetMessageBodyForDialogListConverter
     Implements System.Windows.Data.IValueConverter
 
     Public Function Convert(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
-        Dim vi = TryCast(value, message)
+        Dim msg = TryCast(value, message)
         Dim res = ""
-        If vi IsNot Nothing Then
-            If vi.body?.Length > 0 Then
-                res = vi.body
+        If msg IsNot Nothing Then
+            If msg.body?.Length > 0 Then
+                res = msg.body
                 ' Line breaks become spaces so the body stays on one line, while the labels added
                 ' below sit on their own lines above it.
                 res = res.Replace(vbCrLf, " ").Replace(vbLf, " ")
@@ -22,24 +22,24 @@ Class GetMessageBodyForDialogListConverter
             ' Each label is put in front of what is built so far. Top to bottom the result is
             ' action, attachments, forwarded, body. For example, two attachments, one forward and
             ' body "hi" give "[attachments (2)]", "[Messages (1)]", "hi".
-            If vi.fwd_messages?.Count > 0 Then
-                res = $"[{My.Resources.Resources.Messages} ({vi.fwd_messages.Count})]" + vbCrLf + res
+            If msg.fwd_messages?.Count > 0 Then
+                res = $"[{My.Resources.Resources.Messages} ({msg.fwd_messages.Count})]" + vbCrLf + res
             End If
 
-            If vi.attachments?.Count > 0 Then
+            If msg.attachments?.Count > 0 Then
                 ' A single attachment is named by its kind, several only by their count.
-                If vi.attachments.Count = 1 Then
-                    res = $"[{OtherApi.AttachmentToString(vi.attachments.Item(0))}]" + vbCrLf + res
+                If msg.attachments.Count = 1 Then
+                    res = $"[{OtherApi.AttachmentToString(msg.attachments.Item(0))}]" + vbCrLf + res
                 Else
-                    res = $"[{My.Resources.Resources.attachments} ({vi.attachments.Count})]" + vbCrLf + res
+                    res = $"[{My.Resources.Resources.attachments} ({msg.attachments.Count})]" + vbCrLf + res
                 End If
 
             End If
 
-            If vi.action <> Api.Enums.ChatActions.none Then
+            If msg.action <> Api.Enums.ChatActions.none Then
                 Dim actSB As New StringBuilder("[")
 
-                Select Case vi.action
+                Select Case msg.action
                     Case Api.Enums.ChatActions.chat_photo_update : actSB.Append(My.Resources.Resources.chat_photo_update)
                     Case Api.Enums.ChatActions.chat_photo_remove : actSB.Append(My.Resources.Resources.chat_photo_remove)
                     Case Api.Enums.ChatActions.chat_create : actSB.Append(My.Resources.Resources.action_chat_create)
@@ -47,7 +47,7 @@ Class GetMessageBodyForDialogListConverter
                     Case Api.Enums.ChatActions.chat_title_update
                         actSB.Append(My.Resources.Resources.chat_title_update)
                         actSB.Append(" «")
-                        actSB.Append(vi.action_text)
+                        actSB.Append(msg.action_text)
                         actSB.Append("»")
                     Case Api.Enums.ChatActions.chat_invite_user : actSB.Append(My.Resources.Resources.chat_invite_user)
                     Case Api.Enums.ChatActions.chat_kick_user : actSB.Append(My.Resources.Resources.chat_kick_user)

@@ -13,11 +13,11 @@ Class GetRedirectConverter
         Dim linkStr As String = value.ToString
         ' Create runs outside the Try, so a malformed link throws to the binding instead of being
         ' logged.
-        Dim wr As WebRequest = WebRequest.Create(linkStr)
+        Dim request As WebRequest = WebRequest.Create(linkStr)
         Try
 
             ' Blocking network request on every conversion.
-            Using response As WebResponse = wr.GetResponse()
+            Using response As WebResponse = request.GetResponse()
                 linkStr = If(response.ResponseUri.ToString, linkStr)
             End Using
 

@@ -9,10 +9,10 @@ Class SearhGlobalDT
     Public Overrides Function SelectTemplate(item As Object, container As DependencyObject) As DataTemplate
         ' The item must convert to SearchHints. Every type other than Profile gets the group
         ' template.
-        Dim d As SearchHints = item
+        Dim hint As SearchHints = item
         Dim frwrkElmnt = TryCast(container, FrameworkElement)
 
-        If d.type = SearchHints.HintType.Profile Then
+        If hint.type = SearchHints.HintType.Profile Then
             Return frwrkElmnt.FindResource("ProfileSearchDataTemplate")
         Else '''''if group
             Return frwrkElmnt.FindResource("GroupSearchDataTemplate")

@@ -12,11 +12,11 @@ Public Class FileUtils
                 Dim result As Byte() = New Byte(sourceStream.Length - 1) {}
                 Await sourceStream.ReadAsync(result, 0, sourceStream.Length)
                 Dim encoding = New UTF8Encoding(False)
-                Dim t = encoding.GetString(result)
+                Dim text = encoding.GetString(result)
                 If result.Length > 2 AndAlso result(0) = &HEF AndAlso result(1) = &HBB AndAlso result(2) = &HBF Then
-                    t = t.Substring(1)
+                    text = text.Substring(1)
                 End If
-                Return t
+                Return text
             End Using
         Catch ex As Exception
             MetricaManager.ReportError(ex.Message, ex)
@@ -55,8 +55,7 @@ Public Class FileUtils
     ''' Awaiting the task keeps a second save or a read of the file from meeting it still open.
     ''' </summary>
     Public Shared Async Function WriteJsonAsync(filePath As String, o As Object) As Task
-        Dim fname = filePath
-        Dim write = Await MyJsonConvert.SerializeObjectAsync(o)
-        Await WriteTextAsync(fname, write)
+        Dim json = Await MyJsonConvert.SerializeObjectAsync(o)
+        Await WriteTextAsync(filePath, json)
     End Function
 End Class

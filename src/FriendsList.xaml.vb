@@ -61,9 +61,8 @@ Partial Public Class FriendsList
 
         Dim viewer As ScrollViewer = e.OriginalSource
         viewer.ApplyTemplate()
-        Dim scb = viewer.Template.FindName("PART_VerticalScrollBar", viewer)
 
-        Dim verticalBar As ScrollBar = scb
+        Dim verticalBar As ScrollBar = viewer.Template.FindName("PART_VerticalScrollBar", viewer)
         If Not IsNothing(FriendsCollection1) Then
 
             ' Only a positive multiple of 50 means the last page was full; the next starts at

@@ -8,13 +8,13 @@ Public Class ControlNotificationFriendsOnline
         ' Text is filled only for users UserManager knows; otherwise the line stays blank.
         If UserManager.Contains(notify.user_id) Then
             Select Case notify.type
-                Case 8
+                Case MicroVKTypes.Notification.NotificationType.FriendOnline
                     Run1.Text = OtherApi.SexToString(My.Resources.friend_online, UserManager.GetUser(notify.user_id).sex)
-                Case 9
+                Case MicroVKTypes.Notification.NotificationType.FriendOffline
                     Run1.Text = OtherApi.SexToString(My.Resources.friend_offline, UserManager.GetUser(notify.user_id).sex)
-                Case 61
+                Case MicroVKTypes.Notification.NotificationType.onlineMobile
                     Run1.Text = My.Resources.friend_typing
-                Case 62
+                Case MicroVKTypes.Notification.NotificationType.offlineMobile
                     Run1.Text = My.Resources.friend_typing_chat
             End Select
 
@@ -22,17 +22,17 @@ Public Class ControlNotificationFriendsOnline
 
         ' Speech runs even for unknown users, reading whatever TextBlock1 holds.
         Select Case notify.type
-            Case 8
+            Case MicroVKTypes.Notification.NotificationType.FriendOnline
                 If My.Settings.speak8 Then
                     Speak.ks(TextBlock1.Text)
                 End If
-            Case 9
+            Case MicroVKTypes.Notification.NotificationType.FriendOffline
                 If My.Settings.speak9 Then
                     Speak.ks(TextBlock1.Text)
                 End If
-            Case 61, 62
+            Case MicroVKTypes.Notification.NotificationType.onlineMobile, MicroVKTypes.Notification.NotificationType.offlineMobile
                 Dim key_forTyping As String = notify.user_id.ToString
-                If (My.Settings.speak61 AndAlso notify.type = 61) OrElse (My.Settings.speak62 AndAlso notify.type = 62) Then
+                If (My.Settings.speak61 AndAlso notify.type = MicroVKTypes.Notification.NotificationType.onlineMobile) OrElse (My.Settings.speak62 AndAlso notify.type = MicroVKTypes.Notification.NotificationType.offlineMobile) Then
                     ' Typing is announced at most once per user per minute.
                     If Speak.TypingDictionary.ContainsKey(key_forTyping) Then
                         ' Last spoken 30 s ago stays silent; 61 s ago speaks and restamps.

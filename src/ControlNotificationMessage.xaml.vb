@@ -10,7 +10,7 @@ Public Class ControlNotificationMessage
         TitleTextBlock.Text = If(notify.title.IsNullOrEmpty, New Converter.ConverterNameGet().Convert(notify.user_id, GetType(String), Nothing, Nothing).ToString, notify.title)
         TextTextBlock.Text = If(notify.Message?.body, notify.text)
         If notify.Message IsNot Nothing Then ReplyTextBox.Visibility = Visibility.Visible
-        If (notify.type = 4 AndAlso My.Settings.speak4) OrElse (notify.type = 40 AndAlso My.Settings.speak40) Then
+        If (notify.type = MicroVKTypes.Notification.NotificationType.message AndAlso My.Settings.speak4) OrElse (notify.type = MicroVKTypes.Notification.NotificationType.messageFromChat AndAlso My.Settings.speak40) Then
             Speak.ks(TitleTextBlock.Text & ". " & TextTextBlock.Text)
         End If
     End Sub
@@ -34,6 +34,6 @@ Public Class ControlNotificationMessage
         ReplyTextBox.IsEnabled = True
         If mid <= 0 Then Return
         NotificationsManager.VisibleNotifications.FirstOrDefault(Function(g) g.Content Is Me)?.growParrentContent?.PlayHideAnimation()
-        NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = notify.user_id, .chat_id = notify.chat_id, .type = 41, .text = My.Resources.SendSuccessfully, .tag = notify.tag}}.ToList, False, True)
+        NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = notify.user_id, .chat_id = notify.chat_id, .type = MicroVKTypes.Notification.NotificationType.Messagereadforchat, .text = My.Resources.SendSuccessfully, .tag = notify.tag}}.ToList, False, True)
     End Sub
 End Class

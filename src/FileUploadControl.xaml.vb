@@ -46,7 +46,7 @@ Public NotInheritable Class FileUploadControl
             _webClient1?.CancelAsync()
         End If
 
-        delaySendingCheckBox1.Visibility = If(Type = 0, Visibility.Visible, Visibility.Collapsed)
+        delaySendingCheckBox1.Visibility = If(Type = SendControl.SendControlType.Message, Visibility.Visible, Visibility.Collapsed)
     End Sub
 
     Private Sub webClient1_UploadProgressChanged(sender As Object, e As UploadProgressChangedEventArgs)

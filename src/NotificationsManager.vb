@@ -56,8 +56,8 @@ Public Class NotificationsManager
 
     Public Shared Sub RemoveByType(type As Integer)
         ' Walks backwards because RemoveNotification changes VisibleNotifications during the loop.
-        For a = VisibleNotifications.Count - 1 To 0 Step -1
-            Dim ctrl = VisibleNotifications.Item(a)
+        For i = VisibleNotifications.Count - 1 To 0 Step -1
+            Dim ctrl = VisibleNotifications.Item(i)
             If ctrl.Type = type Then RemoveNotification(ctrl)
         Next
     End Sub
@@ -164,16 +164,16 @@ Public Class NotificationsManager
     ''' Every item is recorded first. Then do-not-disturb, the per-type switch, per-contact
     ''' NoticeSettings and favourites-only decide which items get a pop-up.
     ''' </summary>
-    Public Shared Async Sub ShowNotify(ByVal a As List(Of Notification), Optional ByVal isIgnoreSetting As Boolean = False, Optional ByVal fromNotify As Boolean = False)
+    Public Shared Async Sub ShowNotify(ByVal notifications As List(Of Notification), Optional ByVal isIgnoreSetting As Boolean = False, Optional ByVal fromNotify As Boolean = False)
         Dim currentTime = Now()
-        AddRangeToDB(a)
+        AddRangeToDB(notifications)
         ' AddRangeToDB runs before the bell checks, so muted items still reach AllNotifications.
         If IsBellOff Then Return
         If IsBellSleep Then
             ' An expired sleep period resets the bell status and lets this batch through.
             If BellSleepTime > Now() Then Return Else OtherApi.MyWindow1.BeelChangeStatus(0)
         End If
-        For Each item In a
+        For Each item In notifications
             item.Index = GrowlNotifiactions1.IndexCounter
             GrowlNotifiactions1.IndexCounter += 1
             ' Wraps the index counter back to 0 before it can overflow.
@@ -266,8 +266,8 @@ Public Class NotificationsManager
                         For Each notificationElement As GrowlNotification In VisibleNotifications
                             Dim friendControl = TryCast(notificationElement.Content, ControlNotificationFriendsOnline)
                             If friendControl IsNot Nothing Then
-                                Dim notificationRemoveTest = CType(friendControl.DataContext, Notification)
-                                If notificationRemoveTest.user_id = item.user_id AndAlso notificationRemoveTest.type = Notification.NotificationType.onlineMobile Then
+                                Dim shownNotification = CType(friendControl.DataContext, Notification)
+                                If shownNotification.user_id = item.user_id AndAlso shownNotification.type = Notification.NotificationType.onlineMobile Then
                                     RemoveNotification(notificationElement)
                                     Exit For
                                 End If

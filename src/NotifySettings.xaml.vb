@@ -154,13 +154,13 @@ Partial Public NotInheritable Class NotifySettings
             u = New user With {.first_name = _title, .photo = "https://vk.com/images/camera_50.png"}
         End If
 
-        Dim af = (From box In FavoriteCheckBoxsPanel.Children.OfType(Of CheckBox)
+        Dim checkedFavoriteBoxes = (From box In FavoriteCheckBoxsPanel.Children.OfType(Of CheckBox)
                       Where box.IsChecked)
-        Dim ant = af.Select(Function(box) CInt(box.Tag?.ToString.ToInt)).ToArray
+        Dim activeCodes = checkedFavoriteBoxes.Select(Function(box) CInt(box.Tag?.ToString.ToInt)).ToArray
 
-        Dim ai = (From box In IgnoreCheckBoxsPanel.Children.OfType(Of CheckBox)
+        Dim checkedIgnoreBoxes = (From box In IgnoreCheckBoxsPanel.Children.OfType(Of CheckBox)
                       Where box.IsChecked)
-        Dim nant = ai.Select(Function(box) CInt(box.Tag?.ToString.ToInt)).ToArray
+        Dim notActiveCodes = checkedIgnoreBoxes.Select(Function(box) CInt(box.Tag?.ToString.ToInt)).ToArray
 
         If n Is Nothing Then
             n = New NoticeSettings With {.Id = Key}
@@ -172,9 +172,9 @@ Partial Public NotInheritable Class NotifySettings
 
         ' The code lists are kept only while their mark is checked. Unchecking a mark stores
         ' Nothing.
-        n.ActiveNotifications = If(FavoriteCheckBox.IsChecked, ant, Nothing)
+        n.ActiveNotifications = If(FavoriteCheckBox.IsChecked, activeCodes, Nothing)
         n.Favorite = FavoriteCheckBox.IsChecked.Value
-        n.NotActiveNotifications = If(IgnoreCheckBox.IsChecked, nant, Nothing)
+        n.NotActiveNotifications = If(IgnoreCheckBox.IsChecked, notActiveCodes, Nothing)
         n.Ignore = IgnoreCheckBox.IsChecked.Value
 
         ' Uses the row as first read, because n has been replaced when no row existed.

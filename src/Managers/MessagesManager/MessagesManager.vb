@@ -51,9 +51,8 @@ Public Class MessagesManager
     Public Shared Function GetUserDialog(user_id As Integer) As MicroVKDialog
         Return GetDialog(user_id)
     End Function
-    Public Shared Function GetChatDialog(user_id As Integer) As MicroVKDialog
-        ' The argument is used as chat_id.
-        Return GetDialog(chat_id:=user_id)
+    Public Shared Function GetChatDialog(chat_id As Integer) As MicroVKDialog
+        Return GetDialog(chat_id:=chat_id)
     End Function
     Public Shared Sub AddDialog(vkList As ApiTypes.vk_list, Optional user_id As Integer = 0, Optional chat_id As Integer = 0)
         ' Dictionary.Add throws on a duplicate key, so check Contains first.
@@ -98,9 +97,9 @@ Public Class MessagesManager
         ' Iterates backwards because removing a tab shifts the indices of later tabs. A forward
         ' loop would skip items.
         For i As Integer = DialogsTabControl.Items.Count - 1 To 0 Step -1
-            Dim w = TryCast(DialogsTabControl.Items(i), MyTabItem)
-            If w.Description = fragment Then
-                DialogsTabControl.Items.Remove(w)
+            Dim dialogTab = TryCast(DialogsTabControl.Items(i), MyTabItem)
+            If dialogTab.Description = fragment Then
+                DialogsTabControl.Items.Remove(dialogTab)
             End If
         Next
         ' The dictionary entry is dropped even if no tab matched.
@@ -109,13 +108,13 @@ Public Class MessagesManager
     Public Shared Sub CloseOtherDialog(user_id As Integer, chat_id As Integer)
         Dim fragment As String = ApiHelper.GetFragment(user_id, chat_id)
         For i As Integer = DialogsTabControl.Items.Count - 1 To 0 Step -1
-            Dim w = TryCast(DialogsTabControl.Items(i), MyTabItem)
-            If w.Description <> fragment Then
-                DialogsTabControl.Items.Remove(w)
+            Dim dialogTab = TryCast(DialogsTabControl.Items(i), MyTabItem)
+            If dialogTab.Description <> fragment Then
+                DialogsTabControl.Items.Remove(dialogTab)
                 ' Ids are read back from each removed tab's fragment so their dictionary entries
                 ' go too.
-                Dim user_id_1 As Integer = w.Description.GetIntParametr("user_id")
-                Dim chat_id_1 As Integer = w.Description.GetIntParametr("chat_id")
+                Dim user_id_1 As Integer = dialogTab.Description.GetIntParametr("user_id")
+                Dim chat_id_1 As Integer = dialogTab.Description.GetIntParametr("chat_id")
                 Remove(user_id_1, chat_id_1)
             End If
         Next

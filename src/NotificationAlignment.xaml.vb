@@ -64,8 +64,7 @@ Public Class NotificationAlignment
             g.CopyFromScreen(screen.Bounds.X, screen.Bounds.Y, 0, 0, screen.Bounds.Size, System.Drawing.CopyPixelOperation.SourceCopy)
         End Using
         bmp.Save(IO.Path.Combine(IO.Path.GetTempPath(), "test.png"), System.Drawing.Imaging.ImageFormat.Png)
-        Dim test = BitampEx.BitmapToImageSource(bmp)
-        Return test
+        Return BitampEx.BitmapToImageSource(bmp)
     End Function
 
 End Class

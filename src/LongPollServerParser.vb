@@ -58,9 +58,9 @@ Public Class LongPollServerParser
         Select Case u.type
             Case LongPollEvent.NewMessage
                 If u.flags.HasFlag(MessageFlags.Outbox) Then Return Nothing
-                Return New Notification With {.type = If(u.chat_id > 0, 40, 4), .user_id = u.user_id, .chat_id = u.chat_id, .text = u.text, .tag = "user_id=" & u.user_id}
+                Return New Notification With {.type = If(u.chat_id > 0, Notification.NotificationType.messageFromChat, Notification.NotificationType.message), .user_id = u.user_id, .chat_id = u.chat_id, .text = u.text, .tag = "user_id=" & u.user_id}
             Case LongPollEvent.ResetMessageFlags
-                If u.flags.HasFlag(MessageFlags.Unread) Then Return New Notification With {.type = 3, .user_id = u.user_id, .chat_id = u.chat_id}
+                If u.flags.HasFlag(MessageFlags.Unread) Then Return New Notification With {.type = Notification.NotificationType.messageDeleteFlags, .user_id = u.user_id, .chat_id = u.chat_id}
             Case LongPollEvent.FriendOnline, LongPollEvent.FriendOffline
                 Return New Notification With {.type = u.type, .user_id = u.user_id, .text = "(" & Api.Messages.DeviceNames.ElementAtOrDefault(u.platform_id) & ")"}
             Case LongPollEvent.Typing, LongPollEvent.UserTypesTextInChat

@@ -18,20 +18,20 @@ Public NotInheritable Class NotificationPage
         Dim notify As Notification
         ' CInt converts the string Tag from XAML, so every Tag must be numeric or this throws.
         Select Case CInt(DirectCast(sender, Button).Tag)
-            Case 3
-                notify = New Notification With {.user_id = user.id, .type = 3, .text = My.Resources.notifycation_color_prewiew}
-            Case 4
+            Case Notification.NotificationType.messageDeleteFlags
+                notify = New Notification With {.user_id = user.id, .type = Notification.NotificationType.messageDeleteFlags, .text = My.Resources.notifycation_color_prewiew}
+            Case Notification.NotificationType.message
                 ' Message types carry a message body and a user_id tag, unlike the plain status
                 ' types.
-                notify = New Notification With {.user_id = user.id, .text = My.Resources.notifycation_color_prewiew, .type = 4, .Message = New ApiTypes.message With {.body = My.Resources.notifycation_color_prewiew}, .tag = "user_id=" & user.id}
-            Case 40
-                notify = New Notification With {.user_id = user.id, .text = My.Resources.notifycation_color_prewiew, .type = 40, .Message = New ApiTypes.message With {.body = My.Resources.notifycation_color_prewiew}, .tag = "user_id=" & user.id}
+                notify = New Notification With {.user_id = user.id, .text = My.Resources.notifycation_color_prewiew, .type = Notification.NotificationType.message, .Message = New ApiTypes.message With {.body = My.Resources.notifycation_color_prewiew}, .tag = "user_id=" & user.id}
+            Case Notification.NotificationType.messageFromChat
+                notify = New Notification With {.user_id = user.id, .text = My.Resources.notifycation_color_prewiew, .type = Notification.NotificationType.messageFromChat, .Message = New ApiTypes.message With {.body = My.Resources.notifycation_color_prewiew}, .tag = "user_id=" & user.id}
             Case 41
                 notify = New Notification With {.user_id = user.id, .type = 41, .text = My.Resources.SendSuccessfully, .tag = "user_id=" & user.id}
-            Case 8
-                notify = New Notification With {.user_id = user.id, .type = 8, .text = "(" & Api.Messages.DeviceNames(6) & ")"}
-            Case 9
-                notify = New Notification With {.user_id = user.id, .type = 9, .text = "(" & Api.Messages.DeviceNames(6) & ")"}
+            Case Notification.NotificationType.FriendOnline
+                notify = New Notification With {.user_id = user.id, .type = Notification.NotificationType.FriendOnline, .text = "(" & Api.Messages.DeviceNames(6) & ")"}
+            Case Notification.NotificationType.FriendOffline
+                notify = New Notification With {.user_id = user.id, .type = Notification.NotificationType.FriendOffline, .text = "(" & Api.Messages.DeviceNames(6) & ")"}
             Case 61
                 notify = New Notification With {.user_id = user.id, .type = 61}
             Case 62

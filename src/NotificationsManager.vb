@@ -221,7 +221,7 @@ Public Class NotificationsManager
                     MetricaManager.ReportError(ex.Message, ex)
                 End Try
             End If
-            If item.type = 3 AndAlso IsEnableNotification Then
+            If item.type = Notification.NotificationType.messageDeleteFlags AndAlso IsEnableNotification Then
                 ' отключаем определенные уведомления
                 If My.Settings.Notification30 Then
                     ' Notification30 limits type 3 to times when the window is inactive.

@@ -9,12 +9,12 @@ Partial Module users
     Async Function usersGet(user_id As String) As Task(Of user_info)
         ' Only the first element of the reply array is read, so one profile comes back even if
         ' several ids are given.
-        Dim js = (Await OtherApi.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interests,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
+        Dim json = (Await OtherApi.VkPost("users.get", "user_ids=" & user_id & "&fields=personal,bdate,nickname,contacts,connections,site,city,home_town,photo_200_orig,activities,interests,music,movies,tv,books,games,about,quotes,education,can_write_private_message, counters"))(0).ToString
 
         Dim settings As New JsonSerializerSettings
         settings.Error = AddressOf HandleFirstNameMissing
 
-        Return Await MyJsonConvert.DeserializeObjectAsync(Of user_info)(js, settings)
+        Return Await MyJsonConvert.DeserializeObjectAsync(Of user_info)(json, settings)
     End Function
 
     ''' <summary>
@@ -36,7 +36,7 @@ Partial Module users
         Else
             query = "user_ids=" & user_ids & "&fields=" & fields
         End If
-        Dim j As JToken = Await OtherApi.VkPost("users.get", query)
-        Return Await MyJsonConvert.DeserializeObjectAsync(Of ObservableCollection(Of profile))(j.ToString)
+        Dim response As JToken = Await OtherApi.VkPost("users.get", query)
+        Return Await MyJsonConvert.DeserializeObjectAsync(Of ObservableCollection(Of profile))(response.ToString)
     End Function
 End Module

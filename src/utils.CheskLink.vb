@@ -6,8 +6,7 @@ Partial Module utils
     Async Function CheskLink(url As String) As Task(Of CheskUrl)
         Dim response = Await OtherApi.VkPost("utils.checkLink", "url=" & WebUtility.UrlEncode(url))
         ' The whole reply object maps onto CheskUrl, with no inner items array to unwrap.
-        Dim ret = Await MyJsonConvert.DeserializeObjectAsync(Of CheskUrl)(response.ToString)
-        Return ret
+        Return Await MyJsonConvert.DeserializeObjectAsync(Of CheskUrl)(response.ToString)
     End Function
 
 End Module

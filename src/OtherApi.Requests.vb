@@ -34,7 +34,7 @@ Partial Module OtherApi
 ' The captcha branch jumps back here, so the same method is sent again with the captcha fields
 ' added to Params.
 Retry:
-        Dim Html As String
+        Dim replyText As String
         Using WC As New WebClient
             WC.Encoding = Encoding.UTF8
             WC.Headers.Add(HttpRequestHeader.ContentType, "application/x-www-form-urlencoded")
@@ -49,18 +49,18 @@ Retry:
             ' Params is concatenated as is, so it must already be URL-encoded. For example,
             ' "user_id=1" becomes "user_id=1&v=5.14&access_token=…", and an empty Params gives a
             ' body starting with "&v=5.14".
-            Html = Await WC.UploadStringTaskAsync(URL, Params + "&v=5.14" + "&access_token=" + AccessToken)
+            replyText = Await WC.UploadStringTaskAsync(URL, Params + "&v=5.14" + "&access_token=" + AccessToken)
         End Using
 
         ' Every reply is parsed as a JSON object, so a body that is not valid JSON throws here
         ' instead of returning Nothing.
-        Dim Parse As JObject = JObject.Parse(Html)
-        If Not IsNothing(Parse("error")) Then
-            Dim vks As VKError = Await MyJsonConvert.DeserializeObjectAsync(Of VKError)(Parse("error").ToString)
+        Dim reply As JObject = JObject.Parse(replyText)
+        If Not IsNothing(reply("error")) Then
+            Dim apiError As VKError = Await MyJsonConvert.DeserializeObjectAsync(Of VKError)(reply("error").ToString)
 
             ' Most codes only show a notification. Codes 5, 7 and 14 open windows. Codes not
             ' listed show the raw code, message and request parameters.
-            Select Case vks.error_code
+            Select Case apiError.error_code
                 Case 1 ' Произошла неизвестная ошибка. Попробуйте повторить запрос позже.
                     ShowMicroVkNot("MicroVK - VKAPI", "Произошла неизвестная ошибка (" + Method + ")")
 
@@ -140,21 +140,21 @@ Retry:
                         Dim captchaNmb As New System.Windows.Controls.TextBox
                         ' The captcha_img value from the error is used as the image address, shown
                         ' at 130 by 50.
-                        content.Children.Add(New Image With {.Source = New BitmapImage(New Uri(Parse("error")("captcha_img").ToString())), .Stretch = Stretch.Uniform, .Width = 130, .Height = 50, .HorizontalAlignment = Windows.HorizontalAlignment.Left})
+                        content.Children.Add(New Image With {.Source = New BitmapImage(New Uri(reply("error")("captcha_img").ToString())), .Stretch = Stretch.Uniform, .Width = 130, .Height = 50, .HorizontalAlignment = Windows.HorizontalAlignment.Left})
                         content.Children.Add(captchaNmb)
 
-                        Dim md As New ModernDialog
-                        md.Title = "Введите код"
-                        md.Content = content
+                        Dim captchaDialog As New ModernDialog
+                        captchaDialog.Title = "Введите код"
+                        captchaDialog.Content = content
                         ' Whatever is in the box when the window closes, even empty text, is sent
                         ' as the answer.
-                        md.ShowDialog()
+                        captchaDialog.ShowDialog()
                         IsCaptchaShow = False
 
                         ' captcha_sid links the typed key to the image that was shown. Both are
                         ' appended to the previous Params, for example
                         ' "user_id=1&captcha_sid=…&captcha_key=abc".
-                        Params += "&captcha_sid=" + Parse("error")("captcha_sid").ToString + "&captcha_key=" + captchaNmb.Text
+                        Params += "&captcha_sid=" + reply("error")("captcha_sid").ToString + "&captcha_key=" + captchaNmb.Text
                         ' If the reply is code 14 again, the window opens again with a new image.
                         GoTo Retry
                     End If
@@ -211,7 +211,7 @@ Retry:
                     ShowMicroVkNot("MicroVK - VKAPI", "Произошла ошибка при работе с рекламным кабинетом (" + Method + ")")
 
                 Case Else
-                    MsgMui("error_code: " & vks.error_code & vbNewLine & "error_msg: " & vks.error_msg & vbNewLine & "request_params: " & JsonConvert.SerializeObject(vks.request_params))
+                    MsgMui("error_code: " & apiError.error_code & vbNewLine & "error_msg: " & apiError.error_msg & vbNewLine & "request_params: " & JsonConvert.SerializeObject(apiError.request_params))
             End Select
 
             ' Every error path ends here with Nothing, so callers must check for Nothing before
@@ -219,7 +219,7 @@ Retry:
             Return Nothing
         Else
             ' Only the "response" member is returned, not the whole reply.
-            Return Parse("response")
+            Return reply("response")
         End If
     End Function
 

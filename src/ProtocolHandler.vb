@@ -16,7 +16,7 @@ Public Class ProtocolHandler
             arg = args.Split(New String() {"?"}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault()
         End If
 
-        Dim flag = True
+        Dim showMainWindow = True
         If arg IsNot Nothing Then
             ' Trailing slashes are dropped, so "im/?sel=5" also gives "im".
             arg = arg.Replace("/", "")
@@ -36,16 +36,16 @@ Public Class ProtocolHandler
                     Managers.MessagesManager.MessagesManager.OpenDialog(peer_id, chat_id, "", "", compact)
                     ' A compact dialog leaves the main window alone; it is brought forward only
                     ' when compact is 0.
-                    flag = compact = 0
+                    showMainWindow = compact = 0
                 Case "2048"
                     OtherApi.MyWindow1.ShowFlyout(MahApps.Metro.Controls.Position.Right, "_2048/Game2048.xaml", My.Resources.Game, True, 0, False)
 
                     My.Settings.isButton = True
-                    flag = True
+                    showMainWindow = True
             End Select
         End If
-        ' Unknown or missing commands also bring the main window forward, since flag starts True.
-        If flag Then
+        ' Unknown or missing commands also bring the main window forward, since showMainWindow starts True.
+        If showMainWindow Then
             If OtherApi.MyWindow1.WindowState = WindowState.Minimized Then
                 OtherApi.MyWindow1.WindowState = WindowState.Normal
             End If
@@ -102,8 +102,8 @@ Public Class ProtocolHandler
             Directory.CreateDirectory(pathForApp)
         End If
 
-        Dim sDir As String
-        sDir = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        Dim desktopDir As String
+        desktopDir = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         Dim icon = Path.Combine(pathForApp, iconName & ".jpg")
         Dim iconToShortcut = Path.Combine(pathForApp, iconName & ".ico")
 
@@ -119,7 +119,7 @@ Public Class ProtocolHandler
         End If
 
         ' Writes an Internet Shortcut file in the INI form the Windows shell reads.
-        Using outputFile As New StreamWriter(sDir + "\\" & name & ".url")
+        Using outputFile As New StreamWriter(desktopDir + "\\" & name & ".url")
             outputFile.WriteLine("[InternetShortcut]")
             outputFile.WriteLine("URL=" + url)
             outputFile.WriteLine("IconIndex=0")

@@ -39,8 +39,8 @@ Public Class GrowlNotifiactions
     End Sub
 
     Private Sub ShowUserListNotifySettings_OnClick(sender As Object, e As RoutedEventArgs)
-        Dim d As New Command.ShowWindowCommand
-        d.Execute(Nothing)
+        Dim showWindowCommand As New Command.ShowWindowCommand
+        showWindowCommand.Execute(Nothing)
         OtherApi.MyWindow1.ContentSource = New Uri("Content/ControlNotifyListSetting.xaml", UriKind.RelativeOrAbsolute)
     End Sub
 
@@ -53,8 +53,8 @@ Public Class GrowlNotifiactions
     ''' </summary>
     Private Shared Async Sub UpdateList(sender As Object, isFavorite As Boolean)
         Dim checkedItem = TryCast(sender, MenuItem)
-        Dim parrentContextMenu = TryCast(TryCast(checkedItem.Parent, ContextMenu).Tag, GrowlNotification)
-        Dim id As String = parrentContextMenu.UserId.ToString
+        Dim notification = TryCast(TryCast(checkedItem.Parent, ContextMenu).Tag, GrowlNotification)
+        Dim id As String = notification.UserId.ToString
         Dim existedSettings = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = id).FirstOrDefaultAsync()
         ' Remembers whether a row existed, to choose UpdateAsync or InsertAsync below.
         Dim existedSettingsCache = existedSettings
@@ -62,23 +62,23 @@ Public Class GrowlNotifiactions
         If checkedItem.IsChecked Then
             If isFavorite Then
                 If existedSettings.ActiveNotifications Is Nothing Then
-                    existedSettings.ActiveNotifications = {parrentContextMenu.Type}
+                    existedSettings.ActiveNotifications = {notification.Type}
                 Else
                     Dim x = existedSettings.ActiveNotifications.ToList
                     ' Remove then Add keeps each type once and moves it last: {3,5} with 3 becomes
                     ' {5,3}.
-                    x.Remove(parrentContextMenu.Type)
-                    x.Add(parrentContextMenu.Type)
+                    x.Remove(notification.Type)
+                    x.Add(notification.Type)
                     existedSettings.ActiveNotifications = x.ToArray
                 End If
                 existedSettings.Favorite = True
             Else
                 If existedSettings.NotActiveNotifications Is Nothing Then
-                    existedSettings.NotActiveNotifications = {parrentContextMenu.Type}
+                    existedSettings.NotActiveNotifications = {notification.Type}
                 Else
                     Dim x = existedSettings.NotActiveNotifications.ToList
-                    x.Remove(parrentContextMenu.Type)
-                    x.Add(parrentContextMenu.Type)
+                    x.Remove(notification.Type)
+                    x.Add(notification.Type)
                     existedSettings.NotActiveNotifications = x.ToArray
                 End If
                 existedSettings.Ignore = True
@@ -87,7 +87,7 @@ Public Class GrowlNotifiactions
             If isFavorite Then
                 If existedSettings IsNot Nothing AndAlso existedSettings.ActiveNotifications IsNot Nothing Then
                     Dim x = existedSettings.ActiveNotifications.ToList
-                    x.Remove(parrentContextMenu.Type)
+                    x.Remove(notification.Type)
                     existedSettings.ActiveNotifications = x.ToArray
                 End If
                 ' Favorite is one flag for all types, and ContextMenu_OnOpened needs both it and
@@ -96,14 +96,14 @@ Public Class GrowlNotifiactions
             Else
                 If existedSettings IsNot Nothing AndAlso existedSettings.NotActiveNotifications IsNot Nothing Then
                     Dim x = existedSettings.NotActiveNotifications.ToList
-                    x.Remove(parrentContextMenu.Type)
+                    x.Remove(notification.Type)
                     existedSettings.NotActiveNotifications = x.ToArray
                 End If
                 existedSettings.Ignore = If(existedSettings.NotActiveNotifications?.Any, False)
             End If
         End If
-        Dim res As New Converter.ConverterUserGet
-        Dim apiUser = TryCast(res.Convert(id, GetType(String), Nothing, Nothing), ApiTypes.user)
+        Dim userConverter As New Converter.ConverterUserGet
+        Dim apiUser = TryCast(userConverter.Convert(id, GetType(String), Nothing, Nothing), ApiTypes.user)
         ' Nothing is saved when the user lookup fails, so the menu change is lost.
         If apiUser IsNot Nothing Then
             existedSettings.Id = id
@@ -119,14 +119,14 @@ Public Class GrowlNotifiactions
     End Sub
 
     Private Async Sub ContextMenu_OnOpened(sender As Object, e As RoutedEventArgs)
-        Dim parrentContextMenu = TryCast(TryCast(sender, ContextMenu).Tag, GrowlNotification)
-        Dim id As String = parrentContextMenu.UserId.ToString
+        Dim notification = TryCast(TryCast(sender, ContextMenu).Tag, GrowlNotification)
+        Dim id As String = notification.UserId.ToString
         Dim existedSettings = Await MicroVKDB.Client.Table(Of NoticeSettings).Where(Function(s) s.Id = id).FirstOrDefaultAsync()
         If existedSettings IsNot Nothing Then
             ' Item 1 is the favourite entry and item 2 the ignore entry; each needs its flag and
             ' the type in its list.
-            TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = existedSettings.Favorite AndAlso Array.IndexOf(existedSettings.ActiveNotifications, parrentContextMenu.Type) >= 0
-            TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = existedSettings.Ignore AndAlso Array.IndexOf(existedSettings.NotActiveNotifications, parrentContextMenu.Type) >= 0
+            TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = existedSettings.Favorite AndAlso Array.IndexOf(existedSettings.ActiveNotifications, notification.Type) >= 0
+            TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = existedSettings.Ignore AndAlso Array.IndexOf(existedSettings.NotActiveNotifications, notification.Type) >= 0
         Else
             TryCast(TryCast(sender, ContextMenu).Items(1), MenuItem).IsChecked = False
             TryCast(TryCast(sender, ContextMenu).Items(2), MenuItem).IsChecked = False

@@ -51,43 +51,43 @@ Partial Public Class SendControl
     ''' The text typed, with smile images turned back into their characters. isClear empties the box.
     ''' </summary>
     Public Function GetText(isClear As Boolean) As String
-        Dim tt As String = ""
+        Dim text As String = ""
         ' Any exception stops the rebuild, and whatever text was built so far is returned.
         Try
             For Each p As Paragraph In TextBox1.Document.Blocks
                 ' Paragraphs after the first start on a new line.
-                If p IsNot TextBox1.Document.Blocks.FirstBlock Then tt = tt + vbNewLine
+                If p IsNot TextBox1.Document.Blocks.FirstBlock Then text = text + vbNewLine
                 For Each inline As Inline In p.Inlines
-                    Dim itup As InlineUIContainer
+                    Dim container As InlineUIContainer
                     Dim byteArrays As Byte()
                     Dim HexString As String
-                    Dim pp As Run
+                    Dim textRun As Run
                     If TypeOf inline Is Run Then
-                        pp = CType(inline, Run)
-                        tt = tt + pp.Text
+                        textRun = CType(inline, Run)
+                        text = text + textRun.Text
                     ElseIf TypeOf inline Is LineBreak Then
-                        tt = tt + vbNewLine
+                        text = text + vbNewLine
                     ElseIf TypeOf inline Is InlineUIContainer Then
-                        itup = CType(inline, InlineUIContainer)
-                        If TypeOf itup.Child Is Image Then
+                        container = CType(inline, InlineUIContainer)
+                        If TypeOf container.Child Is Image Then
                             ' An emoji image stores its character as hex in the file name, between
                             ' the last "/" and the first ".".
-                            HexString = CType(itup.Child, Image).Source.ToString.Split("/").LastOrDefault.Split(".").FirstOrDefault
+                            HexString = CType(container.Child, Image).Source.ToString.Split("/").LastOrDefault.Split(".").FirstOrDefault
                             ' An empty name stops the whole rebuild, so the following inlines are
                             ' dropped.
                             If HexString.Length = 0 Then Exit Try
                             ' Two hex digits make one byte; an odd last digit is ignored.
                             byteArrays = New Byte(HexString.Length \ 2 - 1) {}
 
-                            For I_LOL As Integer = 0 To byteArrays.Length - 1
-                                byteArrays(I_LOL) = Byte.Parse(HexString.Substring(I_LOL * 2, 2), System.Globalization.NumberStyles.HexNumber)
+                            For i As Integer = 0 To byteArrays.Length - 1
+                                byteArrays(i) = Byte.Parse(HexString.Substring(i * 2, 2), System.Globalization.NumberStyles.HexNumber)
                             Next
 
                             ' Code page 1201 is big-endian UTF-16, so "0041" gives bytes 00 41,
                             ' which is "A".
                             Dim unicodeString As String =
                             System.Text.Encoding.GetEncoding(1201).GetString(byteArrays)
-                            tt = tt + unicodeString
+                            text = text + unicodeString
                         End If
 
 
@@ -99,15 +99,15 @@ Partial Public Class SendControl
         End Try
 
         If isClear Then TextBox1.Document.Blocks.Clear()
-        Return tt
+        Return text
     End Function
 
     Private Async Sub Button_Click_4(sender As Object, e As RoutedEventArgs)
         ' Attachments still uploading would be left out of the attachment string.
         If FileUploadControl1.IsLoadingAny Then Return
-        Dim t As String = GetText(False)
+        Dim text As String = GetText(False)
         Dim attachments As String = FileUploadControl1.GetAttachmentString
-        If t.Trim.Length = 0 AndAlso attachments.Length = 0 AndAlso ForwardMessages.Length = 0 Then Return
+        If text.Trim.Length = 0 AndAlso attachments.Length = 0 AndAlso ForwardMessages.Length = 0 Then Return
 
         SendButton1.IsEnabled = False
         Dim isSent As Boolean = False
@@ -116,12 +116,12 @@ Partial Public Class SendControl
                 Dim fragment As String = Tag.ToString
                 Dim user_id As Integer = fragment.GetIntParametr("user_id")
                 Dim chat_id As Integer = fragment.GetIntParametr("chat_id")
-                Dim mid As Integer = Await Api.Messages.Send(ApiHelper.GetPeerId(user_id, chat_id).ToString, t, attachments, ForwardMessages, "", "")
+                Dim mid As Integer = Await Api.Messages.Send(ApiHelper.GetPeerId(user_id, chat_id).ToString, text, attachments, ForwardMessages, "", "")
                 isSent = mid > 0
                 If isSent Then
                     ' The sent message joins the open dialog, so the view shows it at the bottom.
                     MessagesManager.GetDialogForKey(MessagesManager.GetKey(user_id, chat_id))?.items?.Add(New ApiTypes.message With {
-                        .id = mid, .body = t, .out = True, .chat_id = chat_id,
+                        .id = mid, .body = text, .out = True, .chat_id = chat_id,
                         .user_id = If(chat_id > 0, If(OtherApi.MyUser?.id, 0), user_id),
                         .date = DateTimeOffset.Now.ToUnixTimeSeconds.ToString})
                     ' Sending ends the typing shown for this user.
@@ -129,9 +129,9 @@ Partial Public Class SendControl
                     NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = user_id, .chat_id = chat_id, .type = 41, .text = My.Resources.SendSuccessfully, .tag = "user_id=" & user_id}}.ToList, False, False)
                 End If
             Case SendControlType.WallComment
-                isSent = (Await Api.Wall.CreateComment(CommentSettings1.OwnerId, CommentSettings1.PostId, t, 0, attachments)) IsNot Nothing
+                isSent = (Await Api.Wall.CreateComment(CommentSettings1.OwnerId, CommentSettings1.PostId, text, 0, attachments)) IsNot Nothing
             Case SendControlType.Wall
-                isSent = (Await Api.Wall.Post(t, attachments)) IsNot Nothing
+                isSent = (Await Api.Wall.Post(text, attachments)) IsNot Nothing
         End Select
         SendButton1.IsEnabled = True
         If Not isSent Then Return

@@ -20,9 +20,9 @@ Public NotInheritable Class PostViewControl
     End Sub
 
     Private Sub LikeButton_OnClick(sender As Object, e As RoutedEventArgs)
-        Dim obj As wall_post = TryCast(DataContext, wall_post)
-        If obj IsNot Nothing Then
-            Api.Likes.LikeToggle(obj.likes, obj.type.CastToEnum(Of Api.Enums.LikeTypes), obj.source_id, obj.id)
+        Dim post As wall_post = TryCast(DataContext, wall_post)
+        If post IsNot Nothing Then
+            Api.Likes.LikeToggle(post.likes, post.type.CastToEnum(Of Api.Enums.LikeTypes), post.source_id, post.id)
         End If
     End Sub
 

@@ -16,8 +16,8 @@ Public Class SettingEntry
 
     Private Sub InitPath()
         If _settingsPath.IsNullOrEmpty Then
-            Dim profiles As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-            _settingsPath = Path.Combine(Path.Combine(profiles, "MicroVK"), "Settings")
+            Dim localAppData As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+            _settingsPath = Path.Combine(Path.Combine(localAppData, "MicroVK"), "Settings")
         End If
     End Sub
 End Class

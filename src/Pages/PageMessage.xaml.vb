@@ -28,11 +28,11 @@ Public NotInheritable Class PageMessage
     End Sub
 
     Private Sub DialogsListBox_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
-        Dim d = TryCast(DialogsListBox.SelectedItem, ApiTypes.dialog)
-        If d?.message Is Nothing Then Return
+        Dim dialog = TryCast(DialogsListBox.SelectedItem, ApiTypes.dialog)
+        If dialog?.message Is Nothing Then Return
         ' Cleared so that a second click on the same row opens it again.
         DialogsListBox.SelectedIndex = -1
-        MessagesManager.OpenDialog(d.message.user_id, d.message.chat_id)
+        MessagesManager.OpenDialog(dialog.message.user_id, dialog.message.chat_id)
     End Sub
 
     Public Async Sub OnFragmentNavigation(e As FragmentNavigationEventArgs) Implements IContent.OnFragmentNavigation
@@ -62,8 +62,8 @@ Public NotInheritable Class PageMessage
     ''' </summary>
     Private Function NewTab(user_id As Integer, chat_id As Integer, fragment As String) As MyTabItem
         Dim tab As New MyTabItem With {.Description = fragment, .Content = New ControlDialog With {.Fragment = fragment}}
-        Dim d = Api.Messages.DialogsDictionary.GetSafeValue(MessagesManager.GetKey(user_id, chat_id))
-        Dim title As String = If(chat_id > 0, d?.message?.title, If(user_id < 0, UserManager.GetGroup(user_id)?.name, UserManager.GetUser(user_id)?.full_name))
+        Dim dialog = Api.Messages.DialogsDictionary.GetSafeValue(MessagesManager.GetKey(user_id, chat_id))
+        Dim title As String = If(chat_id > 0, dialog?.message?.title, If(user_id < 0, UserManager.GetGroup(user_id)?.name, UserManager.GetUser(user_id)?.full_name))
         If title.IsNullOrEmpty Then title = If(chat_id > 0, chat_id, user_id).ToString
 
         Dim closeButton As New Button With {.Content = "×", .Padding = New Thickness(4, 0, 4, 0), .Margin = New Thickness(6, 0, 0, 0), .ToolTip = My.Resources.Close}

@@ -12,9 +12,9 @@ Public Class ControlNotificationFriendsOnline
                     Run1.Text = OtherApi.SexToString(My.Resources.friend_online, UserManager.GetUser(notify.user_id).sex)
                 Case MicroVKTypes.Notification.NotificationType.FriendOffline
                     Run1.Text = OtherApi.SexToString(My.Resources.friend_offline, UserManager.GetUser(notify.user_id).sex)
-                Case MicroVKTypes.Notification.NotificationType.onlineMobile
+                Case 61
                     Run1.Text = My.Resources.friend_typing
-                Case MicroVKTypes.Notification.NotificationType.offlineMobile
+                Case 62
                     Run1.Text = My.Resources.friend_typing_chat
             End Select
 
@@ -30,9 +30,9 @@ Public Class ControlNotificationFriendsOnline
                 If My.Settings.speak9 Then
                     Speak.ks(TextBlock1.Text)
                 End If
-            Case MicroVKTypes.Notification.NotificationType.onlineMobile, MicroVKTypes.Notification.NotificationType.offlineMobile
+            Case 61, 62
                 Dim key_forTyping As String = notify.user_id.ToString
-                If (My.Settings.speak61 AndAlso notify.type = MicroVKTypes.Notification.NotificationType.onlineMobile) OrElse (My.Settings.speak62 AndAlso notify.type = MicroVKTypes.Notification.NotificationType.offlineMobile) Then
+                If (My.Settings.speak61 AndAlso notify.type = 61) OrElse (My.Settings.speak62 AndAlso notify.type = 62) Then
                     ' Typing is announced at most once per user per minute.
                     If Speak.TypingDictionary.ContainsKey(key_forTyping) Then
                         ' Last spoken 30 s ago stays silent; 61 s ago speaks and restamps.

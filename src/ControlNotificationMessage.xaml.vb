@@ -34,6 +34,6 @@ Public Class ControlNotificationMessage
         ReplyTextBox.IsEnabled = True
         If mid <= 0 Then Return
         NotificationsManager.VisibleNotifications.FirstOrDefault(Function(g) g.Content Is Me)?.growParrentContent?.PlayHideAnimation()
-        NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = notify.user_id, .chat_id = notify.chat_id, .type = MicroVKTypes.Notification.NotificationType.Messagereadforchat, .text = My.Resources.SendSuccessfully, .tag = notify.tag}}.ToList, False, True)
+        NotificationsManager.ShowNotify({New MicroVKTypes.Notification With {.user_id = notify.user_id, .chat_id = notify.chat_id, .type = 41, .text = My.Resources.SendSuccessfully, .tag = notify.tag}}.ToList, False, True)
     End Sub
 End Class

@@ -130,12 +130,12 @@ Friend Class Friends
     Public Shared Async Function EditList(name As String, list_id As Integer, add_user_ids As List(Of Integer),
                                           delete_user_ids As List(Of Integer)) As Task(Of Integer)
         Return Await MicroVkApi.GetResponse(Of Integer)("friends.editList",
-                                                           New String(,) {
-                                                               {"name", name.UrlEncode},
-                                                               {"list_id", list_id.ToString()},
-                                                               {"add_user_ids", add_user_ids.Join(",")},
-                                                               {"delete_user_ids", delete_user_ids.Join(",")}
-                                                           }, False)
+                                                        New String(,) {
+                                                            {"name", name.UrlEncode},
+                                                            {"list_id", list_id.ToString()},
+                                                            {"add_user_ids", add_user_ids.Join(",")},
+                                                            {"delete_user_ids", delete_user_ids.Join(",")}
+                                                        }, False)
     End Function
 
     ''' <summary>

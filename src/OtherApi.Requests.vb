@@ -79,15 +79,15 @@ Retry:
                     If Not IsAuthShow Then
                         ' The dialog is created once and reused, and the Closing handler is
                         ' attached only then, so it is never added twice.
-                        If IsNothing(md) Then
-                            md = New ModernDialog
-                            AddHandler md.Closing, AddressOf md_Closing
+                        If IsNothing(authDialog) Then
+                            authDialog = New ModernDialog
+                            AddHandler authDialog.Closing, AddressOf authDialog_Closing
                         End If
 
-                        md.Title = "Вход"
-                        md.Width = 640
-                        md.Height = 480
-                        md.SizeToContent = SizeToContent.Manual
+                        authDialog.Title = "Вход"
+                        authDialog.Width = 640
+                        authDialog.Height = 480
+                        authDialog.SizeToContent = SizeToContent.Manual
 
                         ' A new browser is made for each sign-in because the previous one is
                         ' disposed after its dialog closes.
@@ -97,13 +97,13 @@ Retry:
                         ' The browser is kept in the module field so the completion handler works
                         ' with the page it loaded.
                         OtherApi.WebBrowser1 = WebBrowser1
-                        md.Content = New WindowsFormsHost With {.Child = OtherApi.WebBrowser1}
+                        authDialog.Content = New WindowsFormsHost With {.Child = OtherApi.WebBrowser1}
 
                         AddHandler OtherApi.WebBrowser1.DocumentCompleted, AddressOf WebBrowser1_LoadCompleted
                         OtherApi.IsAuthShow = True
                         ' This blocks until the window closes. After sign-in this call still
                         ' returns Nothing and the failed request is not sent again.
-                        md.ShowDialog()
+                        authDialog.ShowDialog()
                         OtherApi.IsAuthShow = False
                         OtherApi.WebBrowser1.Dispose()
                     End If

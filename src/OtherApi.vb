@@ -9,7 +9,7 @@ Imports Microsoft.Runtime.CompilerServices
 Partial Module OtherApi
     Public IsCaptchaShow As Boolean = False
     Public IsAuthShow As Boolean = False
-    Public md As ModernDialog
+    Public authDialog As ModernDialog
 
     Public AccessToken As String = ""
     ''' <summary>
@@ -46,11 +46,11 @@ Partial Module OtherApi
     End Sub
 
     ''' <summary>
-    ''' The sign-in dialog md is shown again on the next error 5: closing only hides it.
+    ''' The sign-in dialog authDialog is shown again on the next error 5: closing only hides it.
     ''' </summary>
-    Public Sub md_Closing(sender As Object, e As ComponentModel.CancelEventArgs)
+    Public Sub authDialog_Closing(sender As Object, e As ComponentModel.CancelEventArgs)
         e.Cancel = True
-        md.Hide()
+        authDialog.Hide()
     End Sub
 
     ''' <summary>
@@ -62,7 +62,7 @@ Partial Module OtherApi
         AccessToken = token
         My.Settings.AccessToken = token
         My.Settings.Save()
-        md?.Close()
+        authDialog?.Close()
     End Sub
 
     ''' <summary>

@@ -8,6 +8,6 @@ Public Class ControlMessageSendSuccessfully
         Dim notify As MicroVKTypes.Notification = CType(DataContext, MicroVKTypes.Notification)
         TitleTextBlock.Text = New Converter.ConverterNameGet().Convert(notify.user_id, GetType(String), Nothing, Nothing).ToString
         TextTextBlock.Text = notify.text
-        If My.Settings.speak41 Then Speak.ks(TextTextBlock.Text)
+        If My.Settings.speak41 Then Speak.SpeakText(TextTextBlock.Text)
     End Sub
 End Class

@@ -24,11 +24,11 @@ Public Class ControlNotificationFriendsOnline
         Select Case notify.type
             Case MicroVKTypes.Notification.NotificationType.FriendOnline
                 If My.Settings.speak8 Then
-                    Speak.ks(TextBlock1.Text)
+                    Speak.SpeakText(TextBlock1.Text)
                 End If
             Case MicroVKTypes.Notification.NotificationType.FriendOffline
                 If My.Settings.speak9 Then
-                    Speak.ks(TextBlock1.Text)
+                    Speak.SpeakText(TextBlock1.Text)
                 End If
             Case 61, 62
                 Dim key_forTyping As String = notify.user_id.ToString
@@ -38,16 +38,16 @@ Public Class ControlNotificationFriendsOnline
                         ' Last spoken 30 s ago stays silent; 61 s ago speaks and restamps.
                         If DateDiff(DateInterval.Second, Speak.TypingDictionary(key_forTyping), Now) > 60 Then
                             Speak.TypingDictionary(key_forTyping) = Now
-                            Speak.ks(TextBlock1.Text)
+                            Speak.SpeakText(TextBlock1.Text)
                         End If
                     Else
                         Speak.TypingDictionary.Add(key_forTyping, Now)
-                        Speak.ks(TextBlock1.Text)
+                        Speak.SpeakText(TextBlock1.Text)
                     End If
                 End If
             ' Other types are always spoken, with no settings check.
             Case Else
-                Speak.ks(TextBlock1.Text)
+                Speak.SpeakText(TextBlock1.Text)
         End Select
 
 

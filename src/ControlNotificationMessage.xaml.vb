@@ -11,7 +11,7 @@ Public Class ControlNotificationMessage
         TextTextBlock.Text = If(notify.Message?.body, notify.text)
         If notify.Message IsNot Nothing Then ReplyTextBox.Visibility = Visibility.Visible
         If (notify.type = MicroVKTypes.Notification.NotificationType.message AndAlso My.Settings.speak4) OrElse (notify.type = MicroVKTypes.Notification.NotificationType.messageFromChat AndAlso My.Settings.speak40) Then
-            Speak.ks(TitleTextBlock.Text & ". " & TextTextBlock.Text)
+            Speak.SpeakText(TitleTextBlock.Text & ". " & TextTextBlock.Text)
         End If
     End Sub
 

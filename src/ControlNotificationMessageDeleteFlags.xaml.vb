@@ -8,6 +8,6 @@ Public Class ControlNotificationMessageDeleteFlags
         Dim notify As MicroVKTypes.Notification = CType(DataContext, MicroVKTypes.Notification)
         TitleTextBlock.Text = New Converter.ConverterNameGet().Convert(notify.user_id, GetType(String), Nothing, Nothing).ToString
         TextTextBlock.Text = notify.text
-        If My.Settings.speak3 Then Speak.ks(TitleTextBlock.Text & ". " & TextTextBlock.Text)
+        If My.Settings.speak3 Then Speak.SpeakText(TitleTextBlock.Text & ". " & TextTextBlock.Text)
     End Sub
 End Class

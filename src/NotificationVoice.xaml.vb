@@ -45,6 +45,6 @@ Public NotInheritable Class NotificationVoice
     End Sub
 
     Private Sub TestButton_OnClick(sender As Object, e As RoutedEventArgs)
-        Speak.ks(VoiceTestTextBox.Text)
+        Speak.SpeakText(VoiceTestTextBox.Text)
     End Sub
 End Class

@@ -15,7 +15,7 @@ Public Module Speak
         If SpeechSynthesizer1 Is Nothing Then SpeechSynthesizer1 = New SpeechSynthesizer
     End Sub
 
-    Public Sub ks(text As String)
+    Public Sub SpeakText(text As String)
         If Not My.Settings.IsSpeak OrElse text.IsNullOrEmpty Then Return
         Init()
         Try

@@ -43,7 +43,7 @@ Public Class ApiHelper
             If attachment.type = AttachmentsTypes.photo Then
                 ' Photos get a height limit of 600 only when there is exactly one top attachment.
                 ' A Nothing TopAttachment makes the test Nothing, which falls to 100.
-                preview = attachment.photo.UpdatePhotoFromSize(New System.Windows.Size(attachment.Width, attachment.Height).LimitHeight(If(attachments.TopAttachment?.Count = 1, 600, 100), True))
+                preview = attachment.photo.GetPhotoUrlForSize(New System.Windows.Size(attachment.Width, attachment.Height).LimitHeight(If(attachments.TopAttachment?.Count = 1, 600, 100), True))
             ElseIf attachment.type = AttachmentsTypes.video Then
                 If attachment.Width <= 130 Then
                     preview = attachment.video.photo_130

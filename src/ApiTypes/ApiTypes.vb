@@ -129,7 +129,7 @@ Public Class AttachmentHelper
     ''' <summary>
     ''' Returns an empty string when this instance is not a photo.
     ''' </summary>
-    Public Function UpdatePhotoFromSize(ByVal avariableSize As System.Windows.Size) As String
+    Public Function GetPhotoUrlForSize(ByVal avariableSize As System.Windows.Size) As String
         Dim photoUrl As String = ""
         Dim photo = TryCast(Me, photo)
         If photo IsNot Nothing Then

@@ -27,7 +27,7 @@ Public Class PhotoViewer
             MediaContentControl.Content = Nothing
             ' The flyout is stretched over the window, so the photo size is picked for the window.
             Dim url = If(attachment?.photo IsNot Nothing,
-                         attachment.photo.UpdatePhotoFromSize(New Size(OtherApi.MyWindow1.ActualWidth, OtherApi.MyWindow1.ActualHeight)),
+                         attachment.photo.GetPhotoUrlForSize(New Size(OtherApi.MyWindow1.ActualWidth, OtherApi.MyWindow1.ActualHeight)),
                          attachment?.optimized_preview)
             PhotoImage.Source = If(url.IsNullOrEmpty, Nothing, New BitmapImage(New Uri(url)))
         End If
